@@ -1,0 +1,773 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub btn_ucamcfg_Click(sender As System.Object, e As System.EventArgs) Handles btn_ucamcfg.Click
+        txt_log.Clear()
+        txt_ssh.Clear()
+        If (lst_flines.SelectedIndex <> "-1") And (lst_flines.Items.Count > 0) Then
+            fcurrentitem = lst_flines.SelectedIndex
+            flineremembersel = lst_flines.SelectedIndex
+            fuploadremembersel = lst_flines.SelectedIndex
+        End If
+        If (lst_clines.SelectedIndex <> "-1") And (lst_clines.Items.Count > 0) Then
+            ccurrentitem = lst_clines.SelectedIndex
+            clineremembersel = lst_clines.SelectedIndex
+            cuploadremembersel = lst_clines.SelectedIndex
+
+        End If
+
+        lst_flines.BeginUpdate()
+        lst_clines.BeginUpdate()
+        flinesave()
+        flinesorted = False
+        clinesorted = False
+
+        Dim pconfig As String = ""
+        Dim xtmp As Integer
+        txt_config.Clear()
+        For xtmp = 0 To lst_config.Items.Count - 1
+            If xtmp = lst_config.Items.Count - 1 Then
+                pconfig += lst_config.Items(xtmp)
+            Else
+                pconfig = pconfig + lst_config.Items(xtmp) & vbCrLf
+            End If
+        Next
+
+        Application.DoEvents()
+
+        txt_config.Text = pconfig
+        text_to_listbox()
+        If chk_flinesort.Checked = True Then
+            flinesorted = True
+            flinesorton()
+        Else
+            flinesorted = False
+        End If
+        If chk_clinesort.Checked = True Then
+            clinesorted = True
+            clinesorton()
+        Else
+            clinesorted = False
+        End If
+
+        If (lst_flines.SelectedIndex <> "-1") And (lst_flines.Items.Count > 0) Then
+            lst_flines.SelectedIndex = fuploadremembersel
+        End If
+        If (lst_clines.SelectedIndex <> "-1") And (lst_clines.Items.Count > 0) Then
+            lst_clines.SelectedIndex = cuploadremembersel
+        End If
+        If (lst_flines.SelectedIndex <> "-1") And (lst_flines.Items.Count > 0) Then
+            line_populate("F")
+        End If
+        If (lst_clines.SelectedIndex <> "-1") And (lst_clines.Items.Count > 0) Then
+            line_populate("C")
+        End If
+        lst_flines.EndUpdate()
+        lst_clines.EndUpdate()
+
+        Dim wdbool As Boolean
+        Dim wdlong As Long
+        Dim wdstr As String
+
+        Dim ftp As New Chilkat.Ftp2()
+
+        'check validity 
+        Dim success As Boolean = ftp.UnlockComponent("YOUR_CHILKAT_UNLOCK_CODE")
+        If (success = False) Then
+            MsgBox("Connection Failed")
+            wdlong = "0"
+            Exit Sub
+        Else
+            'The number of milliseconds to wait for a response to a request.
+            '(A value of 5000 milliseconds indicates 5 seconds.
+            '(The default IdleTimeoutMs is 10000 (10 seconds)).
+
+            ftp.IdleTimeoutMs = 5000
+
+            ftp.ConnectTimeout = 4
+            'Connect and login to the FTP server.
+            ftp.Hostname = txt_host.Text
+            ftp.Username = txt_ftpuser.Text
+            ftp.Password = txt_ftppass.Text
+
+            If chk_pasv.Checked = False Then
+                ftp.Passive = False
+            Else
+                ftp.Passive = True
+            End If
+        End If
+
+        ftp.KeepSessionLog = True
+        'The remote file is a text file, so set the transfer mode
+        'to ASCII text. (FTP supports ASCII and binary)
+        ftp.SetTypeAscii()
+
+        wdbool = ftp.Connect()
+        '  Append to the log string
+        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        If (wdbool = False) Then
+            wdlong = ftp.ConnectFailReason
+            If (wdlong = "301") Then
+                MsgBox("Incorrect Login")
+                ftp.Disconnect()
+                wdlong = "0"
+                wdstr = ftp.SessionLog
+                '  Append to the log string
+                txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+                fcurrentitem = lst_flines.SelectedIndex
+                ccurrentitem = lst_clines.SelectedIndex
+
+                Exit Sub
+            Else
+                MsgBox("Connection Failed")
+                wdlong = "0"
+                wdstr = ftp.SessionLog
+                '  Append to the log string
+                txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+                fcurrentitem = lst_flines.SelectedIndex
+                ccurrentitem = lst_clines.SelectedIndex
+                Exit Sub
+            End If
+        End If
+        wdbool = ftp.ChangeRemoteDir(txt_path.Text)
+        If (wdbool = False) Then
+            MsgBox("Connection Failed")
+            wdlong = "0"
+            Exit Sub
+        End If
+        'Upload the file.
+        Dim remoteFilename As String
+        remoteFilename = "CCcam.cfg"
+
+        wdbool = ftp.PutFileFromTextData(remoteFilename, pconfig, "windows-1252")
+        wdlong = ftp.ConnectFailReason
+
+        If (wdbool = False) Then
+            MsgBox("Upload Failed - possible permissions issue")
+            wdlong = "0"
+            Exit Sub
+        Else
+            MsgBox("CCcam Config Uploaded !!")
+
+        End If
+        ftp.Disconnect()
+
+        If InStr(txt_config.Text, "ChilkatLog:") <> 0 Then
+            MsgBox("Connection Failed")
+        End If
+
+        wdstr = ftp.SessionLog
+        '  Append to the log string
+        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        fcurrentitem = lst_flines.SelectedIndex
+        ccurrentitem = lst_clines.SelectedIndex
+    End Sub
+    Private Sub btn_bcamcfg_Click(sender As System.Object, e As System.EventArgs) Handles btn_bcamcfg.Click
+        Dim dialog As New SaveFileDialog
+
+        Dim wdbool As Boolean
+        Dim wdlong As Long
+        Dim wdstr As String
+        'set the dialog options
+        dialog.Filter = "CFG files (*.cfg)|*.cfg|All files (*.*)|*.*"
+        dialog.FileName = "CCcam.cfg"
+        dialog.InitialDirectory = "C:\"
+        'display the save dialog
+        DialogResult = dialog.ShowDialog()
+
+        'check the result
+        If DialogResult <> vbCancel Then
+            Dim locl1 As String = dialog.FileName
+            Dim ftp As New Chilkat.Ftp2()
+
+            'check validity 
+            Dim success As Boolean = ftp.UnlockComponent("YOUR_CHILKAT_UNLOCK_CODE")
+            If (success = False) Then
+                MsgBox("Connection Failed")
+                wdlong = "0"
+                Exit Sub
+            End If
+
+            ftp.ConnectTimeout = 4
+            'Connect and login to the FTP server.
+            ftp.Hostname = txt_host.Text
+            ftp.Username = txt_ftpuser.Text
+            ftp.Password = txt_ftppass.Text
+
+            If chk_pasv.Checked = False Then
+                ftp.Passive = False
+            Else
+                ftp.Passive = True
+            End If
+
+
+            ftp.KeepSessionLog = True
+            'The remote file is a text file, so set the transfer mode
+            'to ASCII text. (FTP supports ASCII and binary)
+
+            ftp.SetTypeAscii()
+
+            wdbool = ftp.Connect()
+            wdlong = ftp.ConnectFailReason
+
+            If (wdbool = False) Then
+
+                If (wdlong = "301") Then
+                    MsgBox("Incorrect Login")
+                    wdlong = "0"
+
+                    Exit Sub
+                Else
+                    MsgBox("Connection Failed")
+                    wdlong = "0"
+
+                    Exit Sub
+                End If
+            End If
+
+            wdbool = ftp.ChangeRemoteDir(txt_path.Text)
+
+            If (wdbool = False) Then
+                MsgBox("Connection Failed")
+                wdlong = "0"
+                Exit Sub
+            End If
+            'Download the file.
+            Dim remoteFilename As String
+            remoteFilename = "CCcam.cfg"
+
+            wdbool = ftp.GetFile(remoteFilename, locl1)
+            If (wdbool = False) Then
+                MsgBox("Connection Failed")
+                wdlong = "0"
+
+            Else
+                MsgBox("CCcam.cfg Saved")
+                Exit Sub
+            End If
+
+            ftp.Disconnect()
+            If InStr(txt_config.Text, "ChilkatLog:") <> 0 Then
+                MsgBox("Connection Failed")
+            End If
+
+            wdstr = ftp.SessionLog
+            '  Append to the log string
+            txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        End If
+    End Sub
+    Private Sub btn_sshccrestart_Click(sender As System.Object, e As System.EventArgs) Handles btn_sshccrestart.Click
+        If (ssh_exec.Connected = False) Then
+            ssh_exec.InvokeThrough = Me
+            ssh_exec.SSHUser = "root"
+            ssh_exec.SSHPassword = "YOUR_SSH_PASSWORD"
+            ssh_exec.SSHHost = txt_host.Text
+        End If
+        Try
+            ssh_exec.Execute("cccam restart")
+            MsgBox("CCcam Restarted")
+        Catch ex As nsoftware.IPWorksSSH.IPWorksSSHException
+            MessageBox.Show(ex.Message)
+        End Try
+        ssh_exec.SSHLogoff()
+
+    End Sub
+
+    Private Sub Sexec1_OnSSHServerAuthentication(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecSSHServerAuthenticationEventArgs) Handles ssh_exec.OnSSHServerAuthentication
+        ' THIS EVENT FIRES TO VALIDATE THE SSH HOST
+        e.Accept = True
+    End Sub
+
+    Private Sub Sexec1_OnStdout(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecStdoutEventArgs) Handles ssh_exec.OnStdout
+        txt_ssh.AppendText(e.Text.Replace(vbLf, Environment.NewLine))
+    End Sub
+    Private Sub ddline_search()
+        Dim ddn As Integer
+        Dim ddstring As String = ""
+        Dim ddstring2 As String = ""
+        Dim ddstartpos As Integer = 0
+
+
+        ddlinextmp2 = ddconfigcount - 1
+
+        ddxtmp2 = ddconfigcount - 1
+        For ddlinextmp = 0 To ddlinextmp2
+            ddlinetmpstring = lst_ddconfig.Items(ddlinextmp)
+
+            If InStr(ddlinetmpstring, "password='") Then
+                ddlinextmp += 1
+                ddlinetmpstring = lst_ddconfig.Items(ddlinextmp)
+
+                ddlinestartpos = ddlinextmp
+
+                While InStr(ddlinetmpstring, ",")
+                    ddn = InStr(ddlinetmpstring, ",")
+                    ddstring = ddlinetmpstring.Substring(ddstartpos, (ddn - 1))
+                    ddlinetmpstring = ddlinetmpstring.Substring(ddn)
+
+                    ddhost.Add(ddstring)
+
+                    ddcount += 1
+                    lst_ddhosts.Items.Add(ddstring)
+                End While
+                ddhost.Add(ddlinetmpstring)
+                ddcount += 1
+                lst_ddhosts.Items.Add(ddlinetmpstring)
+            End If
+
+            If ddcount > 0 Then
+                lst_ddhosts.SetSelected(0, True)
+            End If
+        Next
+    End Sub
+    Private Sub cmd_ddclientget_Click(sender As System.Object, e As System.EventArgs) Handles cmd_ddclientget.Click
+
+        ddsorted = False
+        chk_ddsort.Checked = False
+
+        ddfullreset()
+
+        If txt_host.Text = "" Then
+            MsgBox("Please enter Server address")
+        Else
+            txt_log.Clear()
+            get_ddconfig()
+            ddtext_to_listbox()
+        End If
+
+    End Sub
+    Private Sub get_ddconfig()
+        Dim wdbool As Boolean
+        Dim wdstr As String
+        txt_ddconfig.Clear()
+        Dim FileContents As String
+
+        Dim ftp As New Chilkat.Ftp2()
+
+        'check validity 
+        Dim success As Boolean = ftp.UnlockComponent("YOUR_CHILKAT_UNLOCK_CODE")
+        If (success = False) Then
+            MsgBox("Connection Failed")
+            Exit Sub
+        End If
+
+        ftp.Hostname = txt_host.Text
+        ftp.Username = txt_ftpuser.Text
+        ftp.Password = txt_ftppass.Text
+
+
+        If chk_pasv.Checked = False Then
+            ftp.Passive = False
+        Else
+            ftp.Passive = True
+        End If
+
+
+        ftp.KeepSessionLog = True
+        'The remote file is a text file, so set the transfer mode
+        'to ASCII text. (FTP supports ASCII and binary)
+
+        ftp.SetTypeAscii()
+        'Connect and login to the FTP server.
+
+        wdbool = ftp.Connect()
+        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        If (wdbool = False) Then
+
+            MsgBox("Connection Failed")
+            Exit Sub
+        End If
+        wdbool = ftp.ChangeRemoteDir("/etc")
+        If (wdbool = False) Then
+            MsgBox("Connection Failed")
+            Exit Sub
+        End If
+        'Download the file.
+        Dim remoteFilename As String
+        remoteFilename = "ddclient.conf"
+
+        FileContents = ftp.GetRemoteFileTextData(remoteFilename)
+        txt_ddconfig.Clear()
+        If (FileContents = Nothing) Then
+            txt_ddconfig.AppendText(txt_ddconfig.Text + ftp.LastErrorText)
+        Else
+            txt_ddconfig.AppendText(txt_ddconfig.Text + FileContents)
+        End If
+
+        ftp.Disconnect()
+
+
+        wdstr = ftp.SessionLog
+        '  Append to the log string
+        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+    End Sub
+    Private Sub ddfullreset()
+
+        ddcount = 0
+        ddxtmp = 0
+        ddxtmp2 = 0
+        ddlinextmp = 0
+        ddlinextmp2 = 0
+        dd_sortlink.Clear()
+        ddaddcount = 0
+        ddconfigcount = 0
+        ddcurrentitem = 0
+        ddcurrentitemedit = ""
+        dddeletecount = 0
+        ddhost.Clear()
+        ddhostsort.Clear()
+        ddlinesorted = 0
+        ddlinestartpos = 0
+        ddlinetmpstring = ""
+        ddremembersel = 0
+        ddrememberselx = 0
+        ddsorted = False
+        ddhost.Clear()
+        ddhostsort.Clear()
+
+    End Sub
+    Private Sub ddtext_to_listbox()
+        ddfullreset()
+        ddcount = 0
+        lst_ddconfig.Items.Clear()
+        lst_ddhosts.Items.Clear()
+        ddlinetmplines = Split(txt_ddconfig.Text, vbCrLf, -1, CompareMethod.Binary)
+
+        lst_ddconfig.BeginUpdate()
+        For ddxtmp = 0 To UBound(ddlinetmplines)
+            lst_ddconfig.Items.Add(ddlinetmplines(ddxtmp))
+        Next
+        lst_ddconfig.EndUpdate()
+        ddlinetmplines = Nothing
+        ddconfigcount = lst_ddconfig.Items.Count
+
+        ddline_search()
+        If ddcount > 1 Then
+            chk_ddsort.Enabled = True
+            btn_ddnew.Enabled = True
+            btn_dddelete.Enabled = True
+            txt_ddhost.Enabled = True
+        End If
+        ddline_populate()
+    End Sub
+    Private Sub ddline_populate()
+        If ddsorted = True Then
+            txt_ddhost.Text = ddhostsort(ddcurrentitem)
+        Else
+            txt_ddhost.Text = ddhost(ddcurrentitem)
+        End If
+    End Sub
+    Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+        ddfullreset()
+        ddcount = 0
+        lst_ddconfig.Items.Clear()
+        lst_ddhosts.Items.Clear()
+        ddlinetmplines = Split(txt_ddconfig.Text, vbCrLf, -1, CompareMethod.Binary)
+
+        lst_ddconfig.BeginUpdate()
+        For ddxtmp = 0 To UBound(ddlinetmplines)
+            lst_ddconfig.Items.Add(ddlinetmplines(ddxtmp))
+        Next
+        lst_ddconfig.EndUpdate()
+        ddlinetmplines = Nothing
+
+        ddconfigcount = lst_ddconfig.Items.Count
+
+        ddline_search()
+
+        If ddcount > 1 Then
+            chk_ddsort.Enabled = True
+            btn_ddnew.Enabled = True
+            btn_dddelete.Enabled = True
+            txt_ddhost.Enabled = True
+        End If
+        ddline_populate()
+    End Sub
+    Private Sub lst_ddhosts_Click(sender As System.Object, e As System.EventArgs) Handles lst_ddhosts.Click
+        If ddcount <> 0 Then
+            btn_ddnew.Enabled = True
+        End If
+    End Sub
+    Private Sub lst_ddhosts_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles lst_ddhosts.SelectedIndexChanged
+        If (lst_ddhosts.SelectedIndex <> "-1") And (ddcount <> 0) Then
+            ddcurrentitem = lst_ddhosts.SelectedIndex
+
+        End If
+        If lst_ddhosts.Focused = True Then
+            ddline_populate()
+            If lst_flines.Items.Count > 0 Then
+                line_populate("F")
+            End If
+        End If
+    End Sub
+    Private Sub dd_sort()
+        Dim xtmp As Integer
+        Dim sortflag As Integer = 0
+        ddhostsort.Clear()
+
+        Dim hostcount As Integer = lst_ddhosts.Items.Count
+        For lstx As Integer = 0 To (hostcount - 1)
+            xtmp = 0
+            While lst_ddhosts.Items(lstx) <> ddhost(xtmp)
+
+                If xtmp <> (hostcount - 1) Then
+                    xtmp = xtmp + 1
+                End If
+            End While
+            If ddremembersel = xtmp And sortflag = 0 Then
+                sortflag = 1
+                ddremembersel = lstx
+            End If
+
+            ddhostsort.Insert(lstx, ddhost(xtmp))
+            ddsortlink.Insert(lstx, xtmp)
+        Next
+
+
+    End Sub
+    Private Sub chk_ddsort_Click(sender As System.Object, e As System.EventArgs) Handles chk_ddsort.Click
+        Dim xtmp As Integer 'variable
+        Dim sortflag As Integer = 0
+
+
+        ddremembersel = lst_ddhosts.SelectedIndex
+        ddcount = lst_ddhosts.Items.Count
+        xtmp = 0
+        If chk_ddsort.Checked = True Then
+            lst_ddhosts.Sorted = True
+            dd_sort()
+
+            lst_ddhosts.Items.Clear()
+            For xtmp = 0 To (ddcount - 1)
+                lst_ddhosts.Items.Insert(xtmp, ddhost(xtmp))
+            Next
+            ddsorted = True
+            If ddcount <> 0 Then
+                lst_ddhosts.SetSelected(ddremembersel, True)
+            End If
+        End If
+        If chk_ddsort.Checked = False Then
+            lst_ddhosts.Sorted = False
+            lst_ddhosts.Items.Clear()
+            For xtmp = 0 To (ddcount - 1)
+                lst_ddhosts.Items.Insert(xtmp, ddhost(xtmp))
+            Next
+            ddsorted = False
+            If ddcount <> 0 Then
+                lst_ddhosts.SetSelected(ddsortlink(ddremembersel), True)
+            End If
+        End If
+    End Sub
+
+
+    Private Sub txt_ddhost_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_ddhost.LostFocus
+        If (lst_ddhosts.Items(0) <> "") And btn_ddnew.Enabled = True Then
+            ddcurrentitemedit = txt_ddhost.Text
+
+            If ddsorted = True Then
+
+                ddhostsort(ddcurrentitem) = ddcurrentitemedit
+
+                ddhost(ddsortlink(ddcurrentitem)) = ddcurrentitemedit
+            End If
+
+
+            If ddsorted = False Then
+
+                ddhost(ddcurrentitem) = ddcurrentitemedit
+            End If
+
+
+            lst_ddhosts.Items(ddcurrentitem) = ddcurrentitemedit
+
+        End If
+    End Sub
+    Private Sub btn_ddadd_Click(sender As System.Object, e As System.EventArgs) Handles btn_ddadd.Click
+        If txt_ddhost.Text <> "" Then
+
+            ddhost.Add(txt_ddhost.Text)
+
+            lst_ddhosts.Items.Add(txt_ddhost.Text)
+            ddcount = ddcount + 1
+
+            If chk_ddsort.Checked = True Then
+                dd_sort()
+            End If
+            lst_ddhosts.SetSelected(0, True)
+            ddcurrentitem = lst_ddhosts.SelectedIndex
+            ddline_populate()
+
+            btn_dddelete.Enabled = True
+            btn_ddadd.Enabled = False
+            btn_ddnew.Enabled = True
+
+            chk_ddsort.Enabled = True
+
+        End If
+    End Sub
+    Private Sub btn_ddnew_Click(sender As System.Object, e As System.EventArgs) Handles btn_ddnew.Click
+
+        btn_ddnew.Enabled = False
+        btn_dddelete.Enabled = False
+        btn_ddadd.Enabled = True
+        chk_ddsort.Enabled = False
+        lst_ddhosts.ClearSelected()
+        txt_ddhost.Text = ""
+        txt_ddhost.Focus()
+
+    End Sub
+    Private Sub btn_dddelete_Click(sender As System.Object, e As System.EventArgs) Handles btn_dddelete.Click
+        Dim tmp As Integer
+        tmp = ddcurrentitem
+        If ddcount <> 0 Then
+            dddeletecount = dddeletecount + 1
+            lst_ddhosts.Items.RemoveAt(tmp)
+
+            If tmp = ddcount - 1 Then
+                If ddcount > 1 Then
+                    lst_ddhosts.SetSelected(tmp - 1, True)
+                End If
+            Else
+                lst_ddhosts.SetSelected(tmp, True)
+            End If
+
+            'delete the line in the config
+            If ddsorted = True Then
+                ddhost.RemoveAt(ddsortlink(tmp))
+            Else
+                ddhost.RemoveAt(tmp)
+
+
+            End If
+
+            ddcount = ddcount - 1
+            dd_sort()
+            If ddcount <> 0 Then
+                ddline_populate()
+            Else
+                txt_ddhost.Text = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub btn_uddconfig_Click(sender As System.Object, e As System.EventArgs) Handles btn_uddconfig.Click
+        Dim ddconfigdata As String = ""
+        Dim ddtmp As Integer
+        'Removing line to allow for insert
+        lst_ddconfig.Items.RemoveAt(ddlinestartpos)
+
+        If ddsorted = True Then
+
+            If ddcount > 0 Then
+                For ddtmp = 0 To (ddcount - 1)
+                    If ddtmp = 0 Then
+                        ddconfigdata = ddhostsort(ddtmp)
+
+                    Else
+                        ddconfigdata = ddconfigdata + "," + ddhostsort(ddtmp)
+                    End If
+                Next
+            End If
+
+
+            lst_ddconfig.Items.Insert(ddlinestartpos, ddconfigdata)
+
+
+        Else
+            If ddcount > 0 Then
+                For ddtmp = 0 To (ddcount - 1)
+                    If ddtmp = 0 Then
+                        ddconfigdata = ddhost(ddtmp)
+
+                    Else
+                        ddconfigdata = ddconfigdata + "," + ddhost(ddtmp)
+                    End If
+                Next
+            End If
+
+            lst_ddconfig.Items.Insert(ddlinestartpos, ddconfigdata)
+
+
+        End If
+        Dim pconfig As String
+        pconfig = ""
+        For ddtmp = 0 To lst_ddconfig.Items.Count - 1
+            If ddtmp = lst_ddconfig.Items.Count - 1 Then
+                pconfig += lst_ddconfig.Items(ddtmp)
+            Else
+                pconfig = pconfig + lst_ddconfig.Items(ddtmp) & vbCrLf
+            End If
+
+
+        Next
+
+        Dim tffcfg As New Chilkat.Ftp2()
+
+        Dim wdbool As Boolean
+        Dim wdstr As String
+
+        wdbool = tffcfg.UnlockComponent("YOUR_CHILKAT_UNLOCK_CODE")
+        If (wdbool = False) Then
+            MsgBox("Connection Failed")
+            Exit Sub
+        End If
+
+
+        tffcfg.Hostname = txt_host.Text
+        tffcfg.Username = txt_ftpuser.Text
+        tffcfg.Password = txt_ftppass.Text
+
+        If chk_pasv.Checked = False Then
+            tffcfg.Passive = False
+        Else
+            tffcfg.Passive = True
+        End If
+
+        tffcfg.KeepSessionLog = True
+        'The remote file is a text file, so set the transfer mode
+        'to ASCII text. (FTP supports ASCII and binary)
+
+        tffcfg.SetTypeAscii()
+        'Connect and login to the FTP server.
+
+        wdbool = tffcfg.Connect()
+        '  Append to the log string
+        txt_log.AppendText(txt_log.Text + tffcfg.SessionLog + vbCrLf)
+        If (wdbool = False) Then
+            MsgBox("Connection Failed")
+            Exit Sub
+        End If
+        wdbool = tffcfg.ChangeRemoteDir("/etc")
+        If (wdbool = False) Then
+            MsgBox("Connection Failed")
+            Exit Sub
+        End If
+        'Upload the file.
+        Dim remoteFilename As String
+        remoteFilename = "ddclient.conf"
+
+
+        wdbool = tffcfg.PutFileFromTextData(remoteFilename, pconfig, "windows-1252")
+
+        If (wdbool = False) Then
+            MsgBox("Connection Failed")
+            Exit Sub
+        Else
+            MsgBox("DDclient Config Uploaded !!")
+        End If
+
+        tffcfg.Disconnect()
+
+        wdstr = tffcfg.SessionLog
+        '  Append to the log string
+        txt_log.AppendText(txt_log.Text + tffcfg.SessionLog + vbCrLf)
+
+
+    End Sub
+
+
+    Private Sub txt_host_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_host.LostFocus
+        My.Settings.Host = txt_host.Text
+        My.Settings.Save()
+    End Sub
+End Class
