@@ -282,8 +282,6 @@ Partial Public Class Form1
         Dim cfgfile As String
         cfgfile = ftp.GetRemoteFileTextData(configfile)
 
-        ftp.Disconnect()
-
         cfgfile = FixNewLineChars(cfgfile)
 
         'Drop the file into the config control
@@ -298,6 +296,7 @@ Partial Public Class Form1
 
             txt_config.AppendText(txt_config.Text & cfgfile)
         End If
+        ftp.Disconnect()
 
         ' Failure is detected by looking for Chilkat's log marker in the text just placed in the
         ' box, so a config file that itself contained "ChilkatLog:" would also be reported as a

@@ -6,169 +6,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Copies the selected entry's fields into the edit controls. "F" fills the user-entry panel
-    ''' and "C" fills the connection panel; any other value changes nothing.
-    ''' </summary>
-    Private Sub line_unsort(ByVal unsortforc As String)
-
-        Select Case unsortforc
-
-            Case "F"
-                txt_flineuser.Text = fuser(lst_flines.SelectedIndex)
-                txt_flinepass.Text = fpass(lst_flines.SelectedIndex)
-                txt_flinehops.Text = fhops(lst_flines.SelectedIndex)
-                cmb_flineemus.Text = femus(lst_flines.SelectedIndex)
-                cmb_flineemm.Text = femm(lst_flines.SelectedIndex)
-                txt_flinereshares.Text = freshares(lst_flines.SelectedIndex)
-                txt_flineexclude.Text = fexclude(lst_flines.SelectedIndex)
-                ' "None" marks an entry with no exclude list, so the box is shown empty rather
-                ' than showing the word.
-                If fexclude(lst_flines.SelectedIndex) = "None" Then
-                    txt_flineexclude.Text = ""
-                End If
-                txt_flinehost.Text = fhost(lst_flines.SelectedIndex)
-
-                If lst_flines.Items.Count > 0 Then
-                    ' An enabled value of "0" marks a disabled entry, shown as a checked
-                    ' "disabled" box.
-                    If fenabled(lst_flines.SelectedIndex) = "0" Then
-                        chk_flinedisabled.Checked = True
-                    Else
-                        chk_flinedisabled.Checked = False
-                    End If
-                Else
-                    chk_flinedisabled.Checked = False
-                End If
-
-            Case "C"
-                txt_clinehost.Text = chost(lst_clines.SelectedIndex)
-                txt_clineuser.Text = cuser(lst_clines.SelectedIndex)
-                txt_clinepass.Text = cpass(lst_clines.SelectedIndex)
-                txt_clineport.Text = cport(lst_clines.SelectedIndex)
-                cmb_clineemus.Text = cemus(lst_clines.SelectedIndex)
-                txt_clinehops.Text = chops(lst_clines.SelectedIndex)
-                txt_clinefilter.Text = cfilter(lst_clines.SelectedIndex)
-
-                If lst_clines.Items.Count > 0 Then
-                    If cenabled(lst_clines.SelectedIndex) = "0" Then
-                        chk_clinedisabled.Checked = True
-                    Else
-                        chk_clinedisabled.Checked = False
-                    End If
-                Else
-                    chk_clinedisabled.Checked = False
-                End If
-
-        End Select
-    End Sub
-
-    Private Sub chk_flinesort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_flinesort.Click
-        ' The selected position is kept so the same entry can be selected again after the list is
-        ' rebuilt.
-        flineremembersel = lst_flines.SelectedIndex
-        Dim listinstag As Integer = lst_flines.Items.Count
-        Dim listinstag2 As Integer = 0
-
-
-        If chk_flinesort.Checked = True Then
-            lst_flines.Sorted = True
-            line_sort("F")
-            lst_flines.Items.Clear()
-            For listinstag2 = 0 To listinstag - 1
-                lst_flines.Items.Insert(listinstag2, fusersort(listinstag2))
-            Next
-            flinesorted = True
-            If lst_flines.Items.Count > 0 Then
-                lst_flines.SetSelected(flineremembersel, True)
-            End If
-        End If
-        
-
-        If chk_flinesort.Checked = False Then
-            lst_flines.Sorted = False
-            lst_flines.Items.Clear()
-            For listinstag2 = 0 To listinstag - 1
-                lst_flines.Items.Insert(listinstag2, fuser(listinstag2))
-            Next
-            flinesorted = False
-            If lst_flines.Items.Count > 0 Then
-                ' fline_sortlink takes the position selected in the sorted list and gives the
-                ' position to select in the unsorted list.
-                lst_flines.SetSelected(fline_sortlink(flineremembersel), True)
-            End If
-        End If
-
-    End Sub
-
-    Private Sub flinesortoff()
-        Dim listinstag As Integer
-        Dim listinstag2 As Integer
-
-        lst_flines.Sorted = False
-        lst_flines.Items.Clear()
-        For listinstag2 = 0 To listinstag - 1
-            lst_flines.Items.Insert(listinstag2, fuser(listinstag2))
-        Next
-        line_populate("F")
-
-        flinesorted = False
-
-    End Sub
-
-    Private Sub clinesortoff()
-        Dim listinstag As Integer
-        Dim listinstag2 As Integer
-
-        lst_clines.Sorted = False
-        lst_clines.Items.Clear()
-        For listinstag2 = 0 To listinstag - 1
-            lst_clines.Items.Insert(listinstag2, chost(listinstag2))
-        Next
-        line_populate("C")
-
-        clinesorted = False
-
-    End Sub
-
-    Private Sub flinesorton()
-        Dim listinstag As Integer = lst_flines.Items.Count
-        Dim listinstag2 As Integer = 0
-
-
-        lst_flines.Sorted = True
-        line_sort("F")
-        lst_flines.Items.Clear()
-        For listinstag2 = 0 To listinstag - 1
-            lst_flines.Items.Insert(listinstag2, fusersort(listinstag2))
-        Next
-
-        flinesorted = True
-        If lst_flines.Items.Count > 0 Then
-            lst_flines.SetSelected(0, True)
-        End If
-
-    End Sub
-
-    Private Sub clinesorton()
-        Dim listinstag As Integer = lst_clines.Items.Count
-        Dim listinstag2 As Integer = 0
-
-
-        lst_clines.Sorted = True
-        line_sort("C")
-        lst_clines.Items.Clear()
-        For listinstag2 = 0 To listinstag - 1
-            lst_clines.Items.Insert(listinstag2, chostsort(listinstag2))
-        Next
-
-        clinesorted = True
-        If lst_clines.Items.Count > 0 Then
-            lst_clines.SetSelected(0, True)
-        End If
-
-    End Sub
-
-    ''' <summary>
     ''' Rebuilds the configuration text. It removes the previously written F and C lines, finds
     ''' where each section starts, writes every entry again from the unsorted or sorted arrays, and
     ''' puts the joined lines into txt_config.
@@ -355,8 +192,13 @@ Partial Public Class Form1
                 Else
                     fstring = fstring + ", " + fexcludesort(listinstag3) + " }"
                 End If
+                If fexcludesidsort(listinstag3) <> "None" Then
+                    fstring = fstring + " { " + fexcludesidsort(listinstag3) + " }"
+                ElseIf fhostsort(listinstag3) <> "None" Then
+                    fstring = fstring + " { }"
+                End If
                 If fhostsort(listinstag3) <> "None" Then
-                    fstring = fstring + " { } { } " + fhostsort(listinstag3)
+                    fstring = fstring + " { } " + fhostsort(listinstag3)
                 End If
                 ' The written line index is recorded so the next save can remove this line first.
                 flinenumber(listinstag3) = flinestart_count
@@ -375,6 +217,7 @@ Partial Public Class Form1
             clinestart_count = clinestart_count + 1
 
             Do
+                If flinestart_count = lst_config.Items.Count Then Exit Do
                 If lst_config.Items(flinestart_count) = vbCrLf Or lst_config.Items(flinestart_count) = "" Then
                 Else
                     Exit Do
@@ -413,8 +256,13 @@ Partial Public Class Form1
                     fstring = fstring + ", " + fexclude(listinstag3) + " }"
                 End If
 
+                If fexcludesid(listinstag3) <> "None" Then
+                    fstring = fstring + " { " + fexcludesid(listinstag3) + " }"
+                ElseIf fhost(listinstag3) <> "None" Then
+                    fstring = fstring + " { }"
+                End If
                 If fhost(listinstag3) <> "None" Then
-                    fstring = fstring + " { } { } " + fhost(listinstag3)
+                    fstring = fstring + " { } " + fhost(listinstag3)
                 End If
                 flinenumber(listinstag3) = flinestart_count
                 lst_config.Items.Insert(flinestart_count, fstring)
@@ -427,6 +275,7 @@ Partial Public Class Form1
             clinestart_count = clinestart_count + 1
 
             Do
+                If flinestart_count = lst_config.Items.Count Then Exit Do
                 If lst_config.Items(flinestart_count) = vbCrLf Or lst_config.Items(flinestart_count) = "" Then
                 Else
                     Exit Do
@@ -482,6 +331,7 @@ Partial Public Class Form1
             lst_config.Items.Insert(clinestart_count, "")
 
             Do
+                If clinestart_count = lst_config.Items.Count Then Exit Do
                 If lst_config.Items(clinestart_count) = vbCrLf Or lst_config.Items(clinestart_count) = "" Then
                 Else
                     Exit Do
@@ -523,6 +373,7 @@ Partial Public Class Form1
             lst_config.Items.Insert(clinestart_count, "")
 
             Do
+                If clinestart_count = lst_config.Items.Count Then Exit Do
                 If lst_config.Items(clinestart_count) = vbCrLf Or lst_config.Items(clinestart_count) = "" Then
                 Else
                     Exit Do
@@ -560,8 +411,10 @@ Partial Public Class Form1
         cmb_flineemm.Enabled = False
         txt_flinereshares.Enabled = False
         txt_flineexclude.Enabled = False
+        txt_flineexcludesid.Enabled = False
         txt_flinehost.Enabled = False
         btn_exclude.Enabled = False
+        btn_excludesid.Enabled = False
         chk_flinedisabled.Enabled = False
 
     End Sub
@@ -589,8 +442,10 @@ Partial Public Class Form1
         cmb_flineemm.Enabled = True
         txt_flinereshares.Enabled = True
         txt_flineexclude.Enabled = True
+        txt_flineexcludesid.Enabled = True
         txt_flinehost.Enabled = True
         btn_exclude.Enabled = True
+        btn_excludesid.Enabled = True
         chk_flinedisabled.Enabled = True
 
     End Sub

@@ -274,7 +274,9 @@ Partial Public Class Form1
         dialog.FileName = "ddclient.conf"
         dialog.InitialDirectory = "C:\"
 
-        dialog.ShowDialog()
+        If dialog.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+            Exit Sub
+        End If
         save = dialog.FileName
 
         '____Chilkat Code to download from server dd.conf file

@@ -16,6 +16,8 @@ Partial Public Class Form1
             freshares.Add(txt_flinereshares.Text)
             If txt_flineexclude.Text = "" Then fexclude.Add("None")
             If txt_flineexclude.Text <> "" Then fexclude.Add(txt_flineexclude.Text)
+            If txt_flineexcludesid.Text = "" Then fexcludesid.Add("None")
+            If txt_flineexcludesid.Text <> "" Then fexcludesid.Add(txt_flineexcludesid.Text)
             If chk_flinedisabled.Checked = True Then fenabled.Add("0")
             If chk_flinedisabled.Checked = False Then fenabled.Add("1")
             If txt_flinehost.Text = "" Then fhost.Add("None")
@@ -69,6 +71,9 @@ Partial Public Class Form1
         btn_flineadd.Enabled = False
         btn_flinenew.Enabled = True
         chk_flinesort.Enabled = True
+        btn_ocamcfg.Enabled = True
+        btn_bcamcfg.Enabled = True
+        btn_get.Enabled = True
     End Sub
 
     ''' <summary>
@@ -463,6 +468,7 @@ Partial Public Class Form1
                 femm.RemoveAt(fline_sortlink(itmtodelete))
                 freshares.RemoveAt(fline_sortlink(itmtodelete))
                 fexclude.RemoveAt(fline_sortlink(itmtodelete))
+                fexcludesid.RemoveAt(fline_sortlink(itmtodelete))
                 fhost.RemoveAt(fline_sortlink(itmtodelete))
                 fenabled.RemoveAt(fline_sortlink(itmtodelete))
             Else
@@ -473,6 +479,7 @@ Partial Public Class Form1
                 femm.RemoveAt(itmtodelete)
                 freshares.RemoveAt(itmtodelete)
                 fexclude.RemoveAt(itmtodelete)
+                fexcludesid.RemoveAt(itmtodelete)
                 fhost.RemoveAt(itmtodelete)
                 fenabled.RemoveAt(itmtodelete)
             End If

@@ -125,7 +125,7 @@ Partial Public Class Form1
         ' All four of host, port, user and pass must be found. Otherwise nothing is added and the
         ' previously selected C-line is selected again.
         If clinehost <> "" And clineuser <> "" And clinepass <> "" And clineport <> "" Then
-            Button_cline_new()
+            btn_clinenew_Click(sender, e)
             txt_clinehost.Text = clinehost
             txt_clineuser.Text = clineuser
             txt_clinepass.Text = clinepass
@@ -143,7 +143,7 @@ Partial Public Class Form1
                 txt_clinehops.Text = "2"
             End If
 
-            Button_cline_add()
+            btn_clineadd_Click(sender, e)
             Dim tempstorer As String
 
             tempstorer = clinehost
@@ -546,7 +546,7 @@ Partial Public Class Form1
     ''' </summary>
     Function host_update()
 
-        Dim i As Integer = 0
+        Dim i As Integer = -1
 
         For j As Integer = 0 To My.Settings.host.Count - 1
             If Trim(cmb_host.Text) = Trim(My.Settings.host(j)) Then
@@ -554,6 +554,7 @@ Partial Public Class Form1
                 Exit For
             End If
         Next j
+        If i = -1 Then Exit Function
         My.Settings.ftpuser(i) = txt_ftpuser.Text
         My.Settings.ftppass(i) = txt_ftppass.Text
         My.Settings.ftpport(i) = txt_ftpport.Text

@@ -86,9 +86,10 @@ Partial Public Class Form1
 
             ftp.ConnectTimeout = 4
             'Connect and login to the FTP server.
-            ftp.Hostname = txt_host.Text
+            ftp.Hostname = cmb_host.Text
             ftp.Username = txt_ftpuser.Text
             ftp.Password = txt_ftppass.Text
+            ftp.Port = CInt(txt_ftpport.Text)
 
             If chk_pasv.Checked = False Then
                 ftp.Passive = False
@@ -190,9 +191,10 @@ Partial Public Class Form1
 
             ftp.ConnectTimeout = 4
             'Connect and login to the FTP server.
-            ftp.Hostname = txt_host.Text
+            ftp.Hostname = cmb_host.Text
             ftp.Username = txt_ftpuser.Text
             ftp.Password = txt_ftppass.Text
+            ftp.Port = CInt(txt_ftpport.Text)
 
             If chk_pasv.Checked = False Then
                 ftp.Passive = False
@@ -261,7 +263,7 @@ Partial Public Class Form1
             ssh_exec.InvokeThrough = Me
             ssh_exec.SSHUser = "root"
             ssh_exec.SSHPassword = "YOUR_SSH_PASSWORD"
-            ssh_exec.SSHHost = txt_host.Text
+            ssh_exec.SSHHost = cmb_host.Text
         End If
         Try
             ssh_exec.Execute("cccam restart")
@@ -327,7 +329,7 @@ Partial Public Class Form1
 
         ddfullreset()
 
-        If txt_host.Text = "" Then
+        If cmb_host.Text = "" Then
             MsgBox("Please enter Server address")
         Else
             txt_log.Clear()
@@ -351,9 +353,10 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ftp.Hostname = txt_host.Text
+        ftp.Hostname = cmb_host.Text
         ftp.Username = txt_ftpuser.Text
         ftp.Password = txt_ftppass.Text
+        ftp.Port = CInt(txt_ftpport.Text)
 
 
         If chk_pasv.Checked = False Then
@@ -448,7 +451,7 @@ Partial Public Class Form1
             btn_dddelete.Enabled = True
             txt_ddhost.Enabled = True
         End If
-        ddline_populate()
+        If ddcount <> 0 Then ddline_populate()
     End Sub
     Private Sub ddline_populate()
         If ddsorted = True Then
@@ -481,7 +484,7 @@ Partial Public Class Form1
             btn_dddelete.Enabled = True
             txt_ddhost.Enabled = True
         End If
-        ddline_populate()
+        If ddcount <> 0 Then ddline_populate()
     End Sub
     Private Sub lst_ddhosts_Click(sender As System.Object, e As System.EventArgs) Handles lst_ddhosts.Click
         If ddcount <> 0 Then
@@ -500,274 +503,5 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Private Sub dd_sort()
-        Dim xtmp As Integer
-        Dim sortflag As Integer = 0
-        ddhostsort.Clear()
 
-        Dim hostcount As Integer = lst_ddhosts.Items.Count
-        For lstx As Integer = 0 To (hostcount - 1)
-            xtmp = 0
-            While lst_ddhosts.Items(lstx) <> ddhost(xtmp)
-
-                If xtmp <> (hostcount - 1) Then
-                    xtmp = xtmp + 1
-                End If
-            End While
-            If ddremembersel = xtmp And sortflag = 0 Then
-                sortflag = 1
-                ddremembersel = lstx
-            End If
-
-            ddhostsort.Insert(lstx, ddhost(xtmp))
-            ddsortlink.Insert(lstx, xtmp)
-        Next
-
-
-    End Sub
-    Private Sub chk_ddsort_Click(sender As System.Object, e As System.EventArgs) Handles chk_ddsort.Click
-        Dim xtmp As Integer 'variable
-        Dim sortflag As Integer = 0
-
-
-        ddremembersel = lst_ddhosts.SelectedIndex
-        ddcount = lst_ddhosts.Items.Count
-        xtmp = 0
-        If chk_ddsort.Checked = True Then
-            lst_ddhosts.Sorted = True
-            dd_sort()
-
-            lst_ddhosts.Items.Clear()
-            For xtmp = 0 To (ddcount - 1)
-                lst_ddhosts.Items.Insert(xtmp, ddhost(xtmp))
-            Next
-            ddsorted = True
-            If ddcount <> 0 Then
-                lst_ddhosts.SetSelected(ddremembersel, True)
-            End If
-        End If
-        If chk_ddsort.Checked = False Then
-            lst_ddhosts.Sorted = False
-            lst_ddhosts.Items.Clear()
-            For xtmp = 0 To (ddcount - 1)
-                lst_ddhosts.Items.Insert(xtmp, ddhost(xtmp))
-            Next
-            ddsorted = False
-            If ddcount <> 0 Then
-                lst_ddhosts.SetSelected(ddsortlink(ddremembersel), True)
-            End If
-        End If
-    End Sub
-
-
-    Private Sub txt_ddhost_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_ddhost.LostFocus
-        If (lst_ddhosts.Items(0) <> "") And btn_ddnew.Enabled = True Then
-            ddcurrentitemedit = txt_ddhost.Text
-
-            If ddsorted = True Then
-
-                ddhostsort(ddcurrentitem) = ddcurrentitemedit
-
-                ddhost(ddsortlink(ddcurrentitem)) = ddcurrentitemedit
-            End If
-
-
-            If ddsorted = False Then
-
-                ddhost(ddcurrentitem) = ddcurrentitemedit
-            End If
-
-
-            lst_ddhosts.Items(ddcurrentitem) = ddcurrentitemedit
-
-        End If
-    End Sub
-    Private Sub btn_ddadd_Click(sender As System.Object, e As System.EventArgs) Handles btn_ddadd.Click
-        If txt_ddhost.Text <> "" Then
-
-            ddhost.Add(txt_ddhost.Text)
-
-            lst_ddhosts.Items.Add(txt_ddhost.Text)
-            ddcount = ddcount + 1
-
-            If chk_ddsort.Checked = True Then
-                dd_sort()
-            End If
-            lst_ddhosts.SetSelected(0, True)
-            ddcurrentitem = lst_ddhosts.SelectedIndex
-            ddline_populate()
-
-            btn_dddelete.Enabled = True
-            btn_ddadd.Enabled = False
-            btn_ddnew.Enabled = True
-
-            chk_ddsort.Enabled = True
-
-        End If
-    End Sub
-    Private Sub btn_ddnew_Click(sender As System.Object, e As System.EventArgs) Handles btn_ddnew.Click
-
-        btn_ddnew.Enabled = False
-        btn_dddelete.Enabled = False
-        btn_ddadd.Enabled = True
-        chk_ddsort.Enabled = False
-        lst_ddhosts.ClearSelected()
-        txt_ddhost.Text = ""
-        txt_ddhost.Focus()
-
-    End Sub
-    Private Sub btn_dddelete_Click(sender As System.Object, e As System.EventArgs) Handles btn_dddelete.Click
-        Dim tmp As Integer
-        tmp = ddcurrentitem
-        If ddcount <> 0 Then
-            dddeletecount = dddeletecount + 1
-            lst_ddhosts.Items.RemoveAt(tmp)
-
-            If tmp = ddcount - 1 Then
-                If ddcount > 1 Then
-                    lst_ddhosts.SetSelected(tmp - 1, True)
-                End If
-            Else
-                lst_ddhosts.SetSelected(tmp, True)
-            End If
-
-            'delete the line in the config
-            If ddsorted = True Then
-                ddhost.RemoveAt(ddsortlink(tmp))
-            Else
-                ddhost.RemoveAt(tmp)
-
-
-            End If
-
-            ddcount = ddcount - 1
-            dd_sort()
-            If ddcount <> 0 Then
-                ddline_populate()
-            Else
-                txt_ddhost.Text = ""
-            End If
-        End If
-    End Sub
-
-    Private Sub btn_uddconfig_Click(sender As System.Object, e As System.EventArgs) Handles btn_uddconfig.Click
-        Dim ddconfigdata As String = ""
-        Dim ddtmp As Integer
-        'Removing line to allow for insert
-        lst_ddconfig.Items.RemoveAt(ddlinestartpos)
-
-        If ddsorted = True Then
-
-            If ddcount > 0 Then
-                For ddtmp = 0 To (ddcount - 1)
-                    If ddtmp = 0 Then
-                        ddconfigdata = ddhostsort(ddtmp)
-
-                    Else
-                        ddconfigdata = ddconfigdata + "," + ddhostsort(ddtmp)
-                    End If
-                Next
-            End If
-
-
-            lst_ddconfig.Items.Insert(ddlinestartpos, ddconfigdata)
-
-
-        Else
-            If ddcount > 0 Then
-                For ddtmp = 0 To (ddcount - 1)
-                    If ddtmp = 0 Then
-                        ddconfigdata = ddhost(ddtmp)
-
-                    Else
-                        ddconfigdata = ddconfigdata + "," + ddhost(ddtmp)
-                    End If
-                Next
-            End If
-
-            lst_ddconfig.Items.Insert(ddlinestartpos, ddconfigdata)
-
-
-        End If
-        Dim pconfig As String
-        pconfig = ""
-        For ddtmp = 0 To lst_ddconfig.Items.Count - 1
-            If ddtmp = lst_ddconfig.Items.Count - 1 Then
-                pconfig += lst_ddconfig.Items(ddtmp)
-            Else
-                pconfig = pconfig + lst_ddconfig.Items(ddtmp) & vbCrLf
-            End If
-
-
-        Next
-
-        Dim tffcfg As New Chilkat.Ftp2()
-
-        Dim wdbool As Boolean
-        Dim wdstr As String
-
-        wdbool = tffcfg.UnlockComponent("YOUR_CHILKAT_UNLOCK_CODE")
-        If (wdbool = False) Then
-            MsgBox("Connection Failed")
-            Exit Sub
-        End If
-
-
-        tffcfg.Hostname = txt_host.Text
-        tffcfg.Username = txt_ftpuser.Text
-        tffcfg.Password = txt_ftppass.Text
-
-        If chk_pasv.Checked = False Then
-            tffcfg.Passive = False
-        Else
-            tffcfg.Passive = True
-        End If
-
-        tffcfg.KeepSessionLog = True
-        'The remote file is a text file, so set the transfer mode
-        'to ASCII text. (FTP supports ASCII and binary)
-
-        tffcfg.SetTypeAscii()
-        'Connect and login to the FTP server.
-
-        wdbool = tffcfg.Connect()
-        '  Append to the log string
-        txt_log.AppendText(txt_log.Text + tffcfg.SessionLog + vbCrLf)
-        If (wdbool = False) Then
-            MsgBox("Connection Failed")
-            Exit Sub
-        End If
-        wdbool = tffcfg.ChangeRemoteDir("/etc")
-        If (wdbool = False) Then
-            MsgBox("Connection Failed")
-            Exit Sub
-        End If
-        'Upload the file.
-        Dim remoteFilename As String
-        remoteFilename = "ddclient.conf"
-
-
-        wdbool = tffcfg.PutFileFromTextData(remoteFilename, pconfig, "windows-1252")
-
-        If (wdbool = False) Then
-            MsgBox("Connection Failed")
-            Exit Sub
-        Else
-            MsgBox("DDclient Config Uploaded !!")
-        End If
-
-        tffcfg.Disconnect()
-
-        wdstr = tffcfg.SessionLog
-        '  Append to the log string
-        txt_log.AppendText(txt_log.Text + tffcfg.SessionLog + vbCrLf)
-
-
-    End Sub
-
-
-    Private Sub txt_host_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_host.LostFocus
-        My.Settings.Host = txt_host.Text
-        My.Settings.Save()
-    End Sub
 End Class

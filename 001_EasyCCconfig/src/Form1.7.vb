@@ -62,7 +62,8 @@ Partial Public Class Form1
             Else
                 Me.cmb_host.Text = Me.cmb_host.Items(0)
             End If
-
+            My.Settings.lasthost = Me.cmb_host.Items.IndexOf(Me.cmb_host.Text)
+            My.Settings.Save()
         End If
     End Sub
 

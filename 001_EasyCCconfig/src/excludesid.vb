@@ -957,6 +957,37 @@ skip3:
         Form1.txt_flineexcludesid.Focus()
     End Sub
 
+    ''' <summary>
+    ''' Load New: takes another channelinfo file, keeps its path for the next start and fills both
+    ''' lists again from it. The workers can start only once, so each gets a new Thread.
+    ''' </summary>
+    Private Sub btn_loadsid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim fd As New OpenFileDialog
+        fd.Filter = "channelinfo files (*.channelinfo)|*.channelinfo|All files (*.*)|*.*"
+        fd.FileName = "CCcam.channelinfo"
+        fd.InitialDirectory = My.Settings.workingdirchaninfo
+        If fd.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+            Exit Sub
+        End If
+        My.Settings.custom_channelinfo = fd.FileName
+        My.Settings.workingdirchaninfo = IO.Path.GetDirectoryName(fd.FileName)
+        My.Settings.Save()
+
+        sid_reset()
+        lst_channels.Items.Clear()
+        lst_excludelist.Items.Clear()
+        Form1.ListenThread(Form1)
+        sidThread1 = New Thread(AddressOf sidlisten1)
+        sidThread2 = New Thread(AddressOf sidlisten2)
+        sidThread3 = New Thread(AddressOf sidlisten3)
+        sidThread4 = New Thread(AddressOf sidlisten4)
+        sidThread5 = New Thread(AddressOf sidlisten5)
+        sidThread6 = New Thread(AddressOf sidlisten6)
+        sidThread7 = New Thread(AddressOf sidlisten7)
+        sidThread8 = New Thread(AddressOf sidlisten8)
+        sidload2()
+    End Sub
+
     Private Delegate Sub NoParams()
 
 
