@@ -1,0 +1,45 @@
+Imports Chilkat
+Imports Easy_CCconfig
+
+Public Class FtpTests
+    Implements IDisposable
+
+    Public Const Config As String = "# CCcam.cfg" & vbCrLf & "# friends" & vbCrLf & vbCrLf &
+        "F: alice apass 1 0 0 { 0:0:2 }" & vbCrLf & "F: bob bpass 2 1 1 { 0:0:1 }" & vbCrLf & vbCrLf &
+        "# connections" & vbCrLf & vbCrLf & "C: one.example 12000 u1 p1 no { 0:0:2 }" & vbCrLf &
+        "C: two.example 13000 u2 p2 yes { 0:0:1 }" & vbCrLf
+
+    Private ReadOnly server As ReceiverServer = ReceiverServer.Ftp("box", "boxpass")
+    Private ReadOnly f As Form1
+
+    Public Sub New()
+        Ftp2.TestUnlock = True
+        server.Put("var/etc/CCcam.cfg", Config)
+        f = Ui.NewForm()
+        Ui.Run(Sub()
+                   f.cmb_host.Text = "127.0.0.1"
+                   f.txt_ftpuser.Text = "box"
+                   f.txt_ftppass.Text = "boxpass"
+                   f.txt_ftpport.Text = CStr(server.Port)
+                   f.txt_path.Text = "/var/etc/"
+                   f.chk_pasv.Checked = True
+               End Sub)
+        Ui.TakeMessages()
+    End Sub
+
+    <Fact>
+    Public Sub DownloadFillsTheLists()
+        Ui.Run(Sub() f.btn_get.PerformClick())
+        Ui.Run(Sub()
+                   Assert.Equal({"alice", "bob"}, f.lst_flines.Items.Cast(Of String)())
+                   Assert.Equal({"one.example", "two.example"}, f.lst_clines.Items.Cast(Of String)())
+                   Assert.Equal("alice", f.txt_flineuser.Text)
+               End Sub)
+        Assert.Empty(Ui.TakeMessages())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ftp2.TestUnlock = False
+        server.Dispose()
+    End Sub
+End Class
