@@ -267,7 +267,7 @@ Partial Public Class Form1
             ' This walks back from the end of the path to the last backslash. For
             ' "C:\cfg\CCcam.cfg" (16 chars) the loop stops with i = 11, and i - 2 = 9 keeps the
             ' first 7 chars, "C:\cfg\", including the trailing backslash.
-            While tempchar <> "\"
+            While tempchar <> IO.Path.DirectorySeparatorChar
                 tempchar = tempdir.Substring(tempdir.Length - i, 1)
                 i = i + 1
 
@@ -329,7 +329,7 @@ Partial Public Class Form1
 
             tempdir = storer
             Dim i As Integer = 1
-            While tempchar <> "\"
+            While tempchar <> IO.Path.DirectorySeparatorChar
                 tempchar = tempdir.Substring(tempdir.Length - i, 1)
                 i = i + 1
 
