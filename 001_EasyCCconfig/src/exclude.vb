@@ -86,7 +86,7 @@ Public Class exclude
                 Form1.fexcludesort(Form1.fcurrentitem) = Form1.fcurrentitemedit
                 Form1.fexclude(Form1.fline_sortlink(Form1.fcurrentitem)) = Form1.fcurrentitemedit
             End If
-            If Not Form1.flinesorted Then
+            If Not CBool(Form1.flinesorted) Then
                 Form1.fexclude(Form1.fcurrentitem) = Form1.fcurrentitemedit
             End If
         End If

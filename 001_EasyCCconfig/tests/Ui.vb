@@ -19,6 +19,11 @@ Public Module Ui
     Sub New()
         Directory.CreateDirectory(Work)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Work)
+        ' Mono saves a setting never read as empty. The program's App.config gives every value at
+        ' its start; the test host doesn't read that file, so each setting is read once here.
+        For Each p As Configuration.SettingsProperty In Easy_CCconfig.My.MySettings.Default.Properties
+            Dim value = Easy_CCconfig.My.MySettings.Default(p.Name)
+        Next
         ' The UI thread uses only locals here: touching this module's fields before this
         ' constructor ends would wait on the constructor itself.
         Dim made As Control = Nothing
@@ -93,6 +98,11 @@ Public Module Ui
     ''' <summary>A fresh default Form1, shown and loaded, as the program starts it.</summary>
     Public Function NewForm() As Form1
         Return Run(Function()
+                       ' Under the test host Application.StartupPath is the host's folder, so the shipped
+                       ' channel list is given as the program's custom channelinfo.
+                       If Easy_CCconfig.My.MySettings.Default.custom_channelinfo = "" Then
+                           Easy_CCconfig.My.MySettings.Default.custom_channelinfo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CCcam.channelinfo")
+                       End If
                        Easy_CCconfig.My.MyProject.Forms.Form1 = Nothing
                        Easy_CCconfig.My.MyProject.Forms.exclude = Nothing
                        Easy_CCconfig.My.MyProject.Forms.excludesid = Nothing
