@@ -446,7 +446,7 @@ Partial Public Class Form1
                     y = 0
 
                     'Look for the contents in the cline array by comparing clines with contents of cline
-                    Do Until lst_clines.Items.Item(goforc1) = chost(y)
+                    Do Until lst_clines.Items.Item(goforc1) = chost(y) And Not cline_sortlink.Contains(y)
 
                         'Look for the contents in the cline array
                         If y <> (gofor1 - 1) Then y = y + 1
