@@ -9,20 +9,9 @@ Public Class ConnectionTests
 
     Private ReadOnly f As Form1 = Ui.NewForm()
 
-    ''' <summary>Opens the text as Open CFG does.</summary>
-    Private Sub Load(text As String)
-        Dim file = Path.Combine(Ui.NewFolder(), "CCcam.cfg")
-        IO.File.WriteAllText(file, text)
-        Ui.FileAnswers.Enqueue(file)
-        Ui.Run(Sub() f.btn_ocamcfg.PerformClick())
-    End Sub
-
     ''' <summary>Save CFG to a new file; its C-lines.</summary>
     Private Function SavedClines() As String()
-        Dim file = Path.Combine(Ui.NewFolder(), "CCcam.cfg")
-        Ui.FileAnswers.Enqueue(file)
-        Ui.Run(Sub() f.btn_scamcfg.PerformClick())
-        Return IO.File.ReadAllText(file).Split({vbCrLf}, StringSplitOptions.None).Where(Function(l) l.Contains("C: ")).ToArray()
+        Return Ui.Save(f).Split({vbCrLf}, StringSplitOptions.None).Where(Function(l) l.Contains("C: ")).ToArray()
     End Function
 
     Private Function Rows() As String()
@@ -54,7 +43,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub SelectingShowsTheLine()
-        Load(Config)
+        Ui.Open(f, Config)
         Pick(1)
         Assert.Equal("abc.example 13000 u2 p2 yes 1 0500:030700 enabled", Shown())
         Pick(2)
@@ -63,7 +52,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub LeavingAnEditedFieldStoresIt()
-        Load(Config)
+        Ui.Open(f, Config)
         Pick(1)
         Type("new.example", "15000", "nu", "np", "no", "3", "0100:000080")
         Pick(0)
@@ -74,7 +63,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub NewThenAddAppendsALineAndAddWithoutAllFieldsAddsNone()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub() f.btn_clinenew.PerformClick())
         Type("add.example", "16000", "au", "ap", "yes", "1", "")
         Ui.Run(Sub() f.btn_clineadd.PerformClick())
@@ -88,7 +77,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub DeleteRemovesTheSelectedLine()
-        Load(Config)
+        Ui.Open(f, Config)
         Pick(1)
         Ui.Run(Sub() f.btn_clinedelete.PerformClick())
         Assert.Equal({"zed.example", "mid.example"}, Rows())
@@ -98,7 +87,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub SortAToZAndBackKeepTheSelectedLineAndEditsReachIt()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub() Ui.Click(f.chk_clinesort))
         Assert.Equal({"abc.example", "mid.example", "zed.example"}, Rows())
         Assert.Equal(2, Ui.Run(Function() f.lst_clines.SelectedIndex))
@@ -111,7 +100,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub SortKeepsApartLinesThatShareAHost()
-        Load(Config.Replace("mid.example", "zed.example"))
+        Ui.Open(f, Config.Replace("mid.example", "zed.example"))
         Ui.Run(Sub() Ui.Click(f.chk_clinesort))
         Pick(2)
         Assert.Equal("zed.example 14000 u3 p3 no 0 None disabled", Shown())
@@ -121,7 +110,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub DisableCLineIsWrittenCommentedOut()
-        Load(Config)
+        Ui.Open(f, Config)
         Pick(0)
         Ui.Run(Sub() Ui.Click(f.chk_clinedisabled))
         Assert.Equal("#C!!!# C: zed.example 12000 u1 p1 no { 0:0:2 }", SavedClines()(0))
@@ -129,7 +118,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub DisableAllThenEnableAll()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub() f.btn_cdisableall.PerformClick())
         Assert.All(SavedClines(), Sub(l) Assert.StartsWith("#C!!!# C: ", l))
         Ui.Run(Sub() f.btn_cenableall.PerformClick())
@@ -155,7 +144,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub AddCLineFromClipParsesTheClipText()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    Ui.Enter(f.txt_clip1, "C: host.example 12000 user pass yes { 0:0:3 }")
                    f.btn_clip1paste.PerformClick()
@@ -167,7 +156,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub ClipWithoutPasswordAddsNothingAndKeepsTheSelection()
-        Load(Config)
+        Ui.Open(f, Config)
         Pick(1)
         Ui.TakeMessages()
         Ui.Run(Sub()
@@ -181,7 +170,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub SaveWritesTheEditedLinesAndOpeningGivesThemBack()
-        Load(Config)
+        Ui.Open(f, Config)
         Pick(1)
         Type("new.example", "15000", "nu", "np", "no", "3", "0100:000080")
         Ui.Run(Sub() f.btn_clinenew.PerformClick())
@@ -194,7 +183,7 @@ Public Class ConnectionTests
         Assert.Equal("# CCcam.cfg|# friends||F: alice apass 1 0 0 { 0:0:2 }||# connections||C: zed.example 12000 u1 p1 no { 0:0:2 }|" &
                      "C: new.example 15000 nu np no { 0:0:3, 0100:000080 }|#C!!!# C: mid.example 14000 u3 p3 no|C: add.example 16000 au ap yes||# end|",
                      text.Replace(vbCrLf, "|"))
-        Load(text)
+        Ui.Open(f, text)
         Assert.Equal({"zed.example", "new.example", "mid.example", "add.example"}, Rows())
         Pick(1)
         Assert.Equal("new.example 15000 nu np no 3 0100:000080 enabled", Shown())

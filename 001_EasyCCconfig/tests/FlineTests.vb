@@ -8,21 +8,6 @@ Public Class FlineTests
 
     Private ReadOnly f As Form1 = Ui.NewForm()
 
-    ''' <summary>Opens the text as Open CFG does.</summary>
-    Private Sub Load(text As String)
-        Dim file = Path.Combine(Ui.NewFolder(), "CCcam.cfg")
-        IO.File.WriteAllText(file, text)
-        Ui.FileAnswers.Enqueue(file)
-        Ui.Run(Sub() f.btn_ocamcfg.PerformClick())
-    End Sub
-
-    Private Function SaveAndRead() As String
-        Dim file = Path.Combine(Ui.NewFolder(), "CCcam.cfg")
-        Ui.FileAnswers.Enqueue(file)
-        Ui.Run(Sub() f.btn_scamcfg.PerformClick())
-        Return IO.File.ReadAllText(file)
-    End Function
-
     Private Function Friends(saved As String) As String()
         Return saved.Split({vbCrLf}, StringSplitOptions.None).Where(Function(l) l.Contains("F: ")).ToArray()
     End Function
@@ -40,7 +25,7 @@ Public Class FlineTests
 
     <Fact>
     Public Sub OpenThenSaveKeepsEveryField()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    Assert.Equal({"alice", "bob"}, f.lst_flines.Items.Cast(Of String)())
                    Assert.Equal({"one.example"}, f.lst_clines.Items.Cast(Of String)())
@@ -48,16 +33,16 @@ Public Class FlineTests
                    Assert.Equal("0963:000000:0dc5, 0963:000000:0dcc", f.txt_flineexcludesid.Text)
                    Assert.Equal("alice.example", f.txt_flinehost.Text)
                End Sub)
-        Dim saved = SaveAndRead()
+        Dim saved = Ui.Save(f)
         Assert.Equal({"F: alice apass 1 0 0 { 0:0:2, 0100:000080 } { 0963:000000:0dc5, 0963:000000:0dcc } { } alice.example",
                       "#F!!!# F: bob bpass 2 1 1 { 0:0:1 }"}, Friends(saved))
         Assert.Contains("C: one.example 12000 u1 p1 no { 0:0:2 }", saved)
-        Assert.Equal(saved, SaveAndRead())
+        Assert.Equal(saved, Ui.Save(f))
     End Sub
 
     <Fact>
     Public Sub SelectShowsTheFriendAndEditsAreStored()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    Ui.Pick(f.lst_flines, 1)
                    Assert.Equal("bpass", f.txt_flinepass.Text)
@@ -71,12 +56,12 @@ Public Class FlineTests
                    Ui.Click(f.chk_flinedisabled)
                    Assert.Equal("C: " & f.cmb_host.Text & " 12000 bob newpass", f.txt_friendscline.Text)
                End Sub)
-        Assert.Equal("F: bob newpass 3 1 1 { 0:0:1 } { 0963:000000:0dc5 } { } bob.example", Friends(SaveAndRead())(1))
+        Assert.Equal("F: bob newpass 3 1 1 { 0:0:1 } { 0963:000000:0dc5 } { } bob.example", Friends(Ui.Save(f))(1))
     End Sub
 
     <Fact>
     Public Sub GenerateGivesAnEightCharacterPassword()
-        Load(Config)
+        Ui.Open(f, Config)
         Dim pass = Ui.Run(Function()
                               f.btn_flinenew.PerformClick()
                               f.btn_generatepass.PerformClick()
@@ -87,7 +72,7 @@ Public Class FlineTests
 
     <Fact>
     Public Sub NewThenAddAppendsAFriendWithItsOwnLimits()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    f.btn_flinenew.PerformClick()
                    Assert.False(f.btn_get.Enabled)
@@ -104,12 +89,12 @@ Public Class FlineTests
                    Ui.Pick(f.lst_flines, 1)
                    Assert.Equal("", f.txt_flineexcludesid.Text)
                End Sub)
-        Assert.Equal("F: carol cpass 1 0 0 { 0:0:0 } { 09C4:000000:0df0 }", Friends(SaveAndRead())(2))
+        Assert.Equal("F: carol cpass 1 0 0 { 0:0:0 } { 09C4:000000:0df0 }", Friends(Ui.Save(f))(2))
     End Sub
 
     <Fact>
     Public Sub AddWithoutTheRequiredFieldsAddsNothing()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    f.btn_flinenew.PerformClick()
                    f.txt_flineuser.Text = "carol"
@@ -121,7 +106,7 @@ Public Class FlineTests
 
     <Fact>
     Public Sub DeleteRemovesTheSelectedFriendAndItsLimits()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    Ui.Pick(f.lst_flines, 0)
                    f.btn_flinedelete.PerformClick()
@@ -129,12 +114,12 @@ Public Class FlineTests
                    Ui.Pick(f.lst_flines, 0)
                    Assert.Equal("", f.txt_flineexcludesid.Text)
                End Sub)
-        Assert.Equal({"#F!!!# F: bob bpass 2 1 1 { 0:0:1 }"}, Friends(SaveAndRead()))
+        Assert.Equal({"#F!!!# F: bob bpass 2 1 1 { 0:0:1 }"}, Friends(Ui.Save(f)))
     End Sub
 
     <Fact>
     Public Sub SortAndBackKeepEachFriendsFields()
-        Load(Config.Replace("alice", "zed"))
+        Ui.Open(f, Config.Replace("alice", "zed"))
         Ui.Run(Sub()
                    Ui.Click(f.chk_flinesort)
                    Assert.Equal({"bob", "zed"}, f.lst_flines.Items.Cast(Of String)())
@@ -151,16 +136,16 @@ Public Class FlineTests
 
     <Fact>
     Public Sub DisableAllAndEnableAll()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub() f.btn_fdisableall.PerformClick())
-        Assert.All(Friends(SaveAndRead()), Sub(l) Assert.StartsWith("#F!!!# F: ", l))
+        Assert.All(Friends(Ui.Save(f)), Sub(l) Assert.StartsWith("#F!!!# F: ", l))
         Ui.Run(Sub() f.btn_fenableall.PerformClick())
-        Assert.All(Friends(SaveAndRead()), Sub(l) Assert.StartsWith("F: ", l))
+        Assert.All(Friends(Ui.Save(f)), Sub(l) Assert.StartsWith("F: ", l))
     End Sub
 
     <Fact>
     Public Sub FriendsClineIsCopied()
-        Load(Config)
+        Ui.Open(f, Config)
         Ui.Run(Sub()
                    f.cmb_host.Text = "box.example"
                    f.txt_portoptional.Text = "15000"

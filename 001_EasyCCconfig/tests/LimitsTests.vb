@@ -8,17 +8,11 @@ Public Class LimitsTests
     Private ReadOnly f As Form1 = Ui.NewForm()
 
     Public Sub New()
-        Dim file = Path.Combine(Ui.NewFolder(), "CCcam.cfg")
-        IO.File.WriteAllText(file, Config)
-        Ui.FileAnswers.Enqueue(file)
-        Ui.Run(Sub() f.btn_ocamcfg.PerformClick())
+        Ui.Open(f, Config)
     End Sub
 
     Private Function SavedFriend(index As Integer) As String
-        Dim file = Path.Combine(Ui.NewFolder(), "CCcam.cfg")
-        Ui.FileAnswers.Enqueue(file)
-        Ui.Run(Sub() f.btn_scamcfg.PerformClick())
-        Return IO.File.ReadAllLines(file).Where(Function(l) l.StartsWith("F: "))(index)
+        Return Ui.Save(f).Split({vbCrLf}, StringSplitOptions.None).Where(Function(l) l.StartsWith("F: "))(index)
     End Function
 
     Private Function ChannelLimits() As excludesid

@@ -19,11 +19,7 @@ Public Module Ui
     Sub New()
         Directory.CreateDirectory(Work)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Work)
-        ' Mono saves a setting never read as empty. The program's App.config gives every value at
-        ' its start; the test host doesn't read that file, so each setting is read once here.
-        For Each p As Configuration.SettingsProperty In Easy_CCconfig.My.MySettings.Default.Properties
-            Dim value = Easy_CCconfig.My.MySettings.Default(p.Name)
-        Next
+        ReadAllSettings()
         ' The UI thread uses only locals here: touching this module's fields before this
         ' constructor ends would wait on the constructor itself.
         Dim made As Control = Nothing
@@ -95,11 +91,22 @@ Public Module Ui
         Return all
     End Function
 
+    ''' <summary>
+    ''' Mono saves a setting never read (since start or Reload) as empty. The program's App.config
+    ''' gives every value at its start; the test host doesn't read that file, so each is read here.
+    ''' </summary>
+    Public Sub ReadAllSettings()
+        For Each p As Configuration.SettingsProperty In Easy_CCconfig.My.MySettings.Default.Properties
+            Dim value = Easy_CCconfig.My.MySettings.Default(p.Name)
+        Next
+    End Sub
+
     ''' <summary>A fresh default Form1, shown and loaded, as the program starts it.</summary>
     Public Function NewForm() As Form1
         Return Run(Function()
                        ' Under the test host Application.StartupPath is the host's folder, so the shipped
                        ' channel list is given as the program's custom channelinfo.
+                       ReadAllSettings()
                        If Easy_CCconfig.My.MySettings.Default.custom_channelinfo = "" Then
                            Easy_CCconfig.My.MySettings.Default.custom_channelinfo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CCcam.channelinfo")
                        End If
@@ -110,6 +117,22 @@ Public Module Ui
                        f.Show()
                        Return f
                    End Function)
+    End Function
+
+    ''' <summary>Opens the text as Open CFG does.</summary>
+    Public Sub Open(f As Form1, text As String)
+        Dim file = Path.Combine(NewFolder(), "CCcam.cfg")
+        IO.File.WriteAllText(file, text)
+        FileAnswers.Enqueue(file)
+        Run(Sub() f.btn_ocamcfg.PerformClick())
+    End Sub
+
+    ''' <summary>Save CFG to a new file; what it wrote.</summary>
+    Public Function Save(f As Form1) As String
+        Dim file = Path.Combine(NewFolder(), "CCcam.cfg")
+        FileAnswers.Enqueue(file)
+        Run(Sub() f.btn_scamcfg.PerformClick())
+        Return IO.File.ReadAllText(file)
     End Function
 
     ''' <summary>Raises LostFocus as leaving the control does.</summary>
