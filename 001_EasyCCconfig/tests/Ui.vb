@@ -72,7 +72,7 @@ Public Module Ui
                 If FileAnswers.Count = 0 Then
                     Controls(f).OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
                 Else
-                    Dim nameBox = Controls(f).OfType(Of ComboBox)().Last()
+                    Dim nameBox = Controls(f).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                     nameBox.Text = FileAnswers.Dequeue()
                     Controls(f).OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                 End If
