@@ -425,6 +425,7 @@ Partial Public Class Form1
         ddremembersel = 0
         ddrememberselx = 0
         ddsorted = False
+        lst_ddhosts.Sorted = False
         ddhost.Clear()
         ddhostsort.Clear()
 
