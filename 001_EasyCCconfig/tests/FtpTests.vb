@@ -63,14 +63,14 @@ Public Class FtpTests
 
     <Fact>
     Public Sub WrongPasswordSaysIncorrectLogin()
+        Ui.FileAnswers.Enqueue(Path.Combine(Ui.NewFolder(), "backup.cfg"))
         Ui.Run(Sub()
                    f.btn_get.PerformClick()
                    f.txt_ftppass.Text = "wrong"
                    f.btn_get.PerformClick()
                    f.btn_ucamcfg.PerformClick()
+                   f.btn_bcamcfg.PerformClick()
                End Sub)
-        Ui.FileAnswers.Enqueue(Path.Combine(Ui.NewFolder(), "backup.cfg"))
-        Ui.Run(Sub() f.btn_bcamcfg.PerformClick())
         Assert.Equal({"Incorrect Login", "Incorrect Login", "Incorrect Login"}, Ui.TakeMessages())
         Assert.Equal(Config, server.Read("var/etc/CCcam.cfg"))
     End Sub
@@ -90,6 +90,7 @@ Public Class FtpTests
         Assert.Equal({"Connection Failed", "Connection Failed", "Connection Failed"}, Ui.TakeMessages())
         Assert.Equal(Config, server.Read("var/etc/CCcam.cfg"))
         Assert.False(File.Exists(local))
+        Assert.Equal({"alice", "bob"}, Ui.Run(Function() f.lst_flines.Items.Cast(Of String)().ToArray()))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
