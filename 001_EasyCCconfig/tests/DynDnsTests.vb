@@ -15,14 +15,7 @@ Public Class DynDnsTests
         Ftp2.TestUnlock = True
         server.Put("etc/ddclient.conf", Conf)
         f = Ui.NewForm()
-        Ui.Run(Sub()
-                   f.cmb_host.Text = "127.0.0.1"
-                   f.txt_ftpuser.Text = "box"
-                   f.txt_ftppass.Text = "boxpass"
-                   f.txt_ftpport.Text = CStr(server.Port)
-                   f.chk_pasv.Checked = True
-               End Sub)
-        Ui.TakeMessages()
+        server.ShowIn(f)
     End Sub
 
     Private Function Hosts() As String()

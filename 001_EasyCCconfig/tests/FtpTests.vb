@@ -16,15 +16,7 @@ Public Class FtpTests
         Ftp2.TestUnlock = True
         server.Put("var/etc/CCcam.cfg", Config)
         f = Ui.NewForm()
-        Ui.Run(Sub()
-                   f.cmb_host.Text = "127.0.0.1"
-                   f.txt_ftpuser.Text = "box"
-                   f.txt_ftppass.Text = "boxpass"
-                   f.txt_ftpport.Text = CStr(server.Port)
-                   f.txt_path.Text = "/var/etc/"
-                   f.chk_pasv.Checked = True
-               End Sub)
-        Ui.TakeMessages()
+        server.ShowIn(f)
     End Sub
 
     <Fact>

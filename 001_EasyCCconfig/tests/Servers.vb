@@ -11,6 +11,7 @@ Public Class ReceiverServer
     Public ReadOnly Root As String
     Public ReadOnly Port As Integer
     Public ReadOnly SshLog As String
+    Private User, Pass As String
     Private ReadOnly server As Process
 
     Private Sub New(p As Process, root As String, port As Integer, sshLog As String)
@@ -26,7 +27,7 @@ Public Class ReceiverServer
         Dim port = FreePort()
         Dim p = Start("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -d {root} -u {user} -P {pass} -w")
         WaitFor(port)
-        Return New ReceiverServer(p, root, port, Nothing)
+        Return New ReceiverServer(p, root, port, Nothing) With {.User = user, .Pass = pass}
     End Function
 
     ''' <summary>The SSH stand-in on 127.0.0.1:22, taking user/pass.</summary>
@@ -37,6 +38,19 @@ Public Class ReceiverServer
         WaitFor(22)
         Return New ReceiverServer(p, Nothing, 22, log)
     End Function
+
+    ''' <summary>Fills the form's profile fields with this FTP server's.</summary>
+    Public Sub ShowIn(f As Easy_CCconfig.Form1)
+        Ui.Run(Sub()
+                   f.cmb_host.Text = "127.0.0.1"
+                   f.txt_ftpuser.Text = User
+                   f.txt_ftppass.Text = Pass
+                   f.txt_ftpport.Text = CStr(Port)
+                   f.txt_path.Text = "/var/etc/"
+                   f.chk_pasv.Checked = True
+               End Sub)
+        Ui.TakeMessages()
+    End Sub
 
     ''' <summary>Writes a file under the server's root, e.g. "var/etc/CCcam.cfg".</summary>
     Public Sub Put(relative As String, text As String)
