@@ -3,19 +3,13 @@ Imports Chilkat
 Imports Easy_CCconfig
 
 Public Class DynDnsTests
-    Implements IDisposable
+    Inherits FtpFormTests
 
     Public Const Conf As String = "# ddclient.conf" & vbCrLf & "protocol=dyndns2" & vbCrLf & "login=me" & vbCrLf &
         "password='secret'" & vbCrLf & "a.example,x.example,b.example" & vbCrLf & "# end"
 
-    Private ReadOnly server As ReceiverServer = ReceiverServer.Ftp("box", "boxpass")
-    Private ReadOnly f As Form1
-
     Public Sub New()
-        Ftp2.TestUnlock = True
-        server.Put("etc/ddclient.conf", Conf)
-        f = Ui.NewForm()
-        server.ShowIn(f)
+        MyBase.New("etc/ddclient.conf", Conf)
     End Sub
 
     Private Function Hosts() As String()
@@ -145,10 +139,5 @@ Public Class DynDnsTests
         Ui.Run(Sub() f.cmd_ddclientget.PerformClick())
         Assert.Equal({"Connection Failed"}, Ui.TakeMessages())
         Assert.Empty(Hosts())
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ftp2.TestUnlock = False
-        server.Dispose()
     End Sub
 End Class

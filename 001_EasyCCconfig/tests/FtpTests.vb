@@ -2,21 +2,15 @@ Imports Chilkat
 Imports Easy_CCconfig
 
 Public Class FtpTests
-    Implements IDisposable
+    Inherits FtpFormTests
 
     Public Const Config As String = "# CCcam.cfg" & vbCrLf & "# friends" & vbCrLf & vbCrLf &
         "F: alice apass 1 0 0 { 0:0:2 }" & vbCrLf & "F: bob bpass 2 1 1 { 0:0:1 }" & vbCrLf & vbCrLf &
         "# connections" & vbCrLf & vbCrLf & "C: one.example 12000 u1 p1 no { 0:0:2 }" & vbCrLf &
         "C: two.example 13000 u2 p2 yes { 0:0:1 }" & vbCrLf
 
-    Private ReadOnly server As ReceiverServer = ReceiverServer.Ftp("box", "boxpass")
-    Private ReadOnly f As Form1
-
     Public Sub New()
-        Ftp2.TestUnlock = True
-        server.Put("var/etc/CCcam.cfg", Config)
-        f = Ui.NewForm()
-        server.ShowIn(f)
+        MyBase.New("var/etc/CCcam.cfg", Config)
     End Sub
 
     <Fact>
@@ -83,10 +77,5 @@ Public Class FtpTests
         Assert.Equal(Config, server.Read("var/etc/CCcam.cfg"))
         Assert.False(File.Exists(local))
         Assert.Equal({"alice", "bob"}, Ui.Run(Function() f.lst_flines.Items.Cast(Of String)().ToArray()))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ftp2.TestUnlock = False
-        server.Dispose()
     End Sub
 End Class

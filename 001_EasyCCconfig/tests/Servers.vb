@@ -11,7 +11,6 @@ Public Class ReceiverServer
     Public ReadOnly Root As String
     Public ReadOnly Port As Integer
     Public ReadOnly SshLog As String
-    Private User, Pass As String
     Private ReadOnly server As Process
 
     Private Sub New(p As Process, root As String, port As Integer, sshLog As String)
@@ -27,7 +26,7 @@ Public Class ReceiverServer
         Dim port = FreePort()
         Dim p = Start("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -d {root} -u {user} -P {pass} -w")
         WaitFor(port)
-        Return New ReceiverServer(p, root, port, Nothing) With {.User = user, .Pass = pass}
+        Return New ReceiverServer(p, root, port, Nothing)
     End Function
 
     ''' <summary>The SSH stand-in on 127.0.0.1:22, taking user/pass.</summary>
@@ -38,19 +37,6 @@ Public Class ReceiverServer
         WaitFor(22)
         Return New ReceiverServer(p, Nothing, 22, log)
     End Function
-
-    ''' <summary>Fills the form's profile fields with this FTP server's.</summary>
-    Public Sub ShowIn(f As Easy_CCconfig.Form1)
-        Ui.Run(Sub()
-                   f.cmb_host.Text = "127.0.0.1"
-                   f.txt_ftpuser.Text = User
-                   f.txt_ftppass.Text = Pass
-                   f.txt_ftpport.Text = CStr(Port)
-                   f.txt_path.Text = "/var/etc/"
-                   f.chk_pasv.Checked = True
-               End Sub)
-        Ui.TakeMessages()
-    End Sub
 
     ''' <summary>Writes a file under the server's root, e.g. "var/etc/CCcam.cfg".</summary>
     Public Sub Put(relative As String, text As String)
@@ -107,5 +93,36 @@ Public Class ReceiverServer
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not server.HasExited Then server.Kill()
         server.WaitForExit()
+    End Sub
+End Class
+
+''' <summary>
+''' A shown Form1 whose profile points at a new FTP server holding one file, with the FTP
+''' component unlocked by the test's own call, and locked again at the end.
+''' </summary>
+Public MustInherit Class FtpFormTests
+    Implements IDisposable
+
+    Protected ReadOnly server As ReceiverServer = ReceiverServer.Ftp("box", "boxpass")
+    Protected ReadOnly f As Easy_CCconfig.Form1
+
+    Protected Sub New(relative As String, text As String)
+        Chilkat.Ftp2.TestUnlock = True
+        server.Put(relative, text)
+        f = Ui.NewForm()
+        Ui.Run(Sub()
+                   f.cmb_host.Text = "127.0.0.1"
+                   f.txt_ftpuser.Text = "box"
+                   f.txt_ftppass.Text = "boxpass"
+                   f.txt_ftpport.Text = CStr(server.Port)
+                   f.txt_path.Text = "/var/etc/"
+                   f.chk_pasv.Checked = True
+               End Sub)
+        Ui.TakeMessages()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Chilkat.Ftp2.TestUnlock = False
+        server.Dispose()
     End Sub
 End Class
