@@ -74,6 +74,9 @@ Partial Public Class Form1
         btn_ocamcfg.Enabled = True
         btn_bcamcfg.Enabled = True
         btn_get.Enabled = True
+        btn_fenableall.Enabled = True
+        btn_fdisableall.Enabled = True
+        btn_clip1paste.Enabled = True
     End Sub
 
     ''' <summary>

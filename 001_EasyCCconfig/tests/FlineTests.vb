@@ -83,6 +83,7 @@ Public Class FlineTests
                    f.txt_flineexcludesid.Text = "09C4:000000:0df0"
                    f.btn_flineadd.PerformClick()
                    Assert.True(f.btn_get.Enabled AndAlso f.btn_ocamcfg.Enabled AndAlso f.btn_bcamcfg.Enabled)
+                   Assert.True(f.btn_fenableall.Enabled AndAlso f.btn_fdisableall.Enabled AndAlso f.btn_clip1paste.Enabled)
                    Assert.Equal({"alice", "bob", "carol"}, f.lst_flines.Items.Cast(Of String)())
                    Ui.Pick(f.lst_flines, 2)
                    Assert.Equal("09C4:000000:0df0", f.txt_flineexcludesid.Text)

@@ -23,21 +23,27 @@ Public Module Ui
         ' The UI thread uses only locals here: touching this module's fields before this
         ' constructor ends would wait on the constructor itself.
         Dim made As Control = Nothing
+        Dim failed As Exception = Nothing
         Dim started As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
-                                made = New Control()
-                                made.CreateControl()
-                                Dim h = made.Handle
-                                Dim timer As New Windows.Forms.Timer With {.Interval = 50}
-                                AddHandler timer.Tick, Sub(o, e) Answer()
-                                timer.Start()
+                                Try
+                                    made = New Control()
+                                    made.CreateControl()
+                                    Dim h = made.Handle
+                                    Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+                                    AddHandler timer.Tick, Sub(o, e) Answer()
+                                    timer.Start()
+                                Catch ex As Exception
+                                    failed = ex
+                                End Try
                                 started.Set()
-                                Application.Run()
+                                If failed Is Nothing Then Application.Run()
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.IsBackground = True
         t.Start()
         started.WaitOne()
+        If failed IsNot Nothing Then Throw New Exception("The UI thread did not start: " & failed.ToString(), failed)
         pump = made
     End Sub
 
@@ -92,12 +98,13 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Mono saves a setting never read (since start or Reload) as empty. The program's App.config
-    ''' gives every value at its start; the test host doesn't read that file, so each is read here.
+    ''' Mono saves as empty a setting not set since start or Reload that still holds its default.
+    ''' The program's App.config covers that for the program; under the test host each setting is
+    ''' set to its own value here, so every later save writes it.
     ''' </summary>
     Public Sub ReadAllSettings()
         For Each p As Configuration.SettingsProperty In Easy_CCconfig.My.MySettings.Default.Properties
-            Dim value = Easy_CCconfig.My.MySettings.Default(p.Name)
+            Easy_CCconfig.My.MySettings.Default(p.Name) = Easy_CCconfig.My.MySettings.Default(p.Name)
         Next
     End Sub
 
