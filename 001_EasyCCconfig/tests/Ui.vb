@@ -19,7 +19,7 @@ Public Module Ui
     Sub New()
         Directory.CreateDirectory(Work)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Work)
-        ReadAllSettings()
+        SetAllSettings()
         ' The UI thread uses only locals here: touching this module's fields before this
         ' constructor ends would wait on the constructor itself.
         Dim made As Control = Nothing
@@ -102,7 +102,7 @@ Public Module Ui
     ''' The program's App.config covers that for the program; under the test host each setting is
     ''' set to its own value here, so every later save writes it.
     ''' </summary>
-    Public Sub ReadAllSettings()
+    Public Sub SetAllSettings()
         For Each p As Configuration.SettingsProperty In Easy_CCconfig.My.MySettings.Default.Properties
             Easy_CCconfig.My.MySettings.Default(p.Name) = Easy_CCconfig.My.MySettings.Default(p.Name)
         Next
@@ -113,7 +113,7 @@ Public Module Ui
         Return Run(Function()
                        ' Under the test host Application.StartupPath is the host's folder, so the shipped
                        ' channel list is given as the program's custom channelinfo.
-                       ReadAllSettings()
+                       SetAllSettings()
                        If Easy_CCconfig.My.MySettings.Default.custom_channelinfo = "" Then
                            Easy_CCconfig.My.MySettings.Default.custom_channelinfo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CCcam.channelinfo")
                        End If
