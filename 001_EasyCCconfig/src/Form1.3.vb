@@ -231,7 +231,7 @@ Partial Public Class Form1
         ftp.Hostname = cmb_host.Text
         ftp.Username = txt_ftpuser.Text
         ftp.Password = txt_ftppass.Text
-        ftp.Port = CInt(txt_ftpport.Text)
+        ftp.Port = Val(txt_ftpport.Text)
 
         ' Passive mode follows the checkbox; active mode needs the receiver to connect back to
         ' this machine.
@@ -247,7 +247,7 @@ Partial Public Class Form1
         ftp.SetTypeAscii()
 
         success = ftp.Connect()
-        txt_log.AppendText(txt_log.Text & ftp.SessionLog & vbNewLine)
+        txt_log.AppendText(ftp.SessionLog & vbNewLine)
 
         If (success <> True) Then
             loginStatus2 = ftp.ConnectFailReason
@@ -330,7 +330,7 @@ Partial Public Class Form1
 
         Dim strText As String
         strText = ftp.SessionLog
-        txt_log.AppendText(txt_log.Text & ftp.SessionLog & vbNewLine)
+        txt_log.AppendText(ftp.SessionLog & vbNewLine)
 
     End Sub
 
@@ -395,7 +395,7 @@ Partial Public Class Form1
                     y = 0
 
                     'Look for the contents in the fline array by comparing flines with contents of fline
-                    Do Until lst_flines.Items.Item(goforf1) = fuser(y)
+                    Do Until lst_flines.Items.Item(goforf1) = fuser(y) And Not fline_sortlink.Contains(y)
 
                         'Look for the contents in the fline array
                         If y <> (gofor1 - 1) Then y = y + 1

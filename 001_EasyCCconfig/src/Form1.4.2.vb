@@ -96,8 +96,9 @@ Partial Public Class Form1
 
         If friendsidentifier = 0 Then
             If lst_flines.Items.Count > 0 Then
-                ' With no friends header, user entries go at the fixed index 8.
-                flinestart_count = 8
+                ' With no friends header, user entries go at the fixed index 8, or at the end of a
+                ' shorter config.
+                flinestart_count = Math.Min(8, lst_config.Items.Count)
             End If
         End If
 

@@ -271,11 +271,13 @@ Partial Public Class Form1
             fenabled.Insert(flinecount, "1") '' enabled
         End If
         '' gets user, pass, hops, emu, emm
+        ' A trailing space lets a line that ends right after emm be read like one with more fields.
+        linetmpstring = linetmpstring & " "
         flineposition = InStr(linetmpstring, " ")
         flinecut = linetmpstring.Substring(flineposition)
         flineposition = InStr(flinecut, " ")
-        ' Each of user, pass, hops, emu and emm must be followed by a space. If a field ends the
-        ' line, InStr returns 0 and Substring(0, -1) throws.
+        ' Each of user, pass, hops, emu and emm must be followed by a space (emm by the one added
+        ' above). If a field is missing, InStr returns 0 and Substring(0, -1) throws.
         flinecutsegment = flinecut.Substring(0, flineposition - 1)
         fuser.Insert(flinecount, flinecutsegment)
         flineposition = InStr(flinecut, " ")
@@ -340,6 +342,7 @@ Partial Public Class Form1
                                 tmp2count = Len(linetmpexcludes)
                                 If tmp2count > 2 Then
                                     linetmpexcludes = linetmpexcludes.Replace(" ", "")
+                                    tmp2count = Len(linetmpexcludes)
                                     ' A trailing comma left by the last exclude is dropped, so
                                     ' "a,b," is stored as "a,b".
                                     If Trim(linetmpexcludes.Substring(tmp2count - 1, 1)) = "," Then linetmpexcludes = Trim(linetmpexcludes.Substring(0, tmp2count - 1))

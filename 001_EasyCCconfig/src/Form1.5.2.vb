@@ -110,6 +110,8 @@ Partial Public Class Form1
         'pass
         clineposition = InStr(clinecut, " ")
         clinecut = clinecut.Substring(clineposition)
+        ' A line that ends at the password is read as if it went on with the emus word "no".
+        If InStr(clinecut, " ") = 0 Then clinecut = clinecut & " no"
         clineposition = InStr(clinecut, " ")
         clinecutsegment = clinecut.Substring(0, clineposition - 1)
         cpass.Insert(clinecount, clinecutsegment)
@@ -167,9 +169,9 @@ Partial Public Class Form1
                     clinecut = clinecut.Trim()
 
                     If InStr(clinecut.Substring(Len(clinecut) - 1, 1), "}") Then
-                        ' This drops the closing brace and the character before it, then trims.
-                        ' For example, "CAID:0500 }" becomes "CAID:0500".
-                        clinecutsegment = clinecut.Substring(0, Len(clinecut) - 2)
+                        ' This drops the closing brace, then trims. For example, "CAID:0500 }"
+                        ' and "CAID:0500}" both become "CAID:0500".
+                        clinecutsegment = clinecut.Substring(0, Len(clinecut) - 1)
                         clinecutsegment = clinecutsegment.Trim()
                     End If
 

@@ -224,8 +224,8 @@ Partial Public Class Form1
         tft.Hostname = cmb_host.Text
         tft.Username = txt_ftpuser.Text
         tft.Password = txt_ftppass.Text
-        ' Port gets the text of txt_ftpport, so that box must hold a number.
-        tft.Port = txt_ftpport.Text
+        ' Port gets the number in txt_ftpport; Val reads an empty or non-numeric box as 0.
+        tft.Port = Val(txt_ftpport.Text)
         If chk_pasv.Checked = False Then
             tft.Passive = False
         Else
@@ -292,7 +292,7 @@ Partial Public Class Form1
         ftpd.Hostname = cmb_host.Text
         ftpd.Username = txt_ftpuser.Text
         ftpd.Password = txt_ftppass.Text
-        ftpd.Port = txt_ftpport.Text
+        ftpd.Port = Val(txt_ftpport.Text)
         If chk_pasv.Checked = False Then
             ftpd.Passive = False
         Else

@@ -91,9 +91,9 @@ Partial Public Class Form1
                 End If
                 tempspot = InStr(LCase(templineemu), "no")
 
-                ' Three characters or fewer means only "no" or "yes" is left, with no hops block
-                ' after it.
-                If Len(templineemu) <= 3 Then
+                ' Three characters or fewer, or no space, means only the emus word is left, with no
+                ' hops block after it.
+                If Len(templineemu) <= 3 Or InStr(templineemu, " ") = 0 Then
                     clineemu = LCase(Trim(templineemu))
                 Else
                     tempspot = InStr(templineemu, " ")
@@ -412,14 +412,14 @@ Partial Public Class Form1
                 line_populate("C")
             End If
 
-            ' Passing False overwrites the file instead of appending to it.
-            My.Computer.FileSystem.WriteAllText(storer, txt_config.Text, False)
             fcurrentitem = lst_flines.SelectedIndex
             ccurrentitem = lst_clines.SelectedIndex
             ' ResumeLayout and EndUpdate pair with the SuspendLayout and BeginUpdate calls above.
             Me.ResumeLayout()
             lst_flines.EndUpdate()
             lst_clines.EndUpdate()
+            ' Passing False overwrites the file instead of appending to it.
+            My.Computer.FileSystem.WriteAllText(storer, txt_config.Text, False)
         End If
     End Sub
 

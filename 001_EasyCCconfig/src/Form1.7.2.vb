@@ -89,7 +89,7 @@ Partial Public Class Form1
             ftp.Hostname = cmb_host.Text
             ftp.Username = txt_ftpuser.Text
             ftp.Password = txt_ftppass.Text
-            ftp.Port = CInt(txt_ftpport.Text)
+            ftp.Port = Val(txt_ftpport.Text)
 
             If chk_pasv.Checked = False Then
                 ftp.Passive = False
@@ -105,7 +105,7 @@ Partial Public Class Form1
 
         wdbool = ftp.Connect()
         '  Append to the log string
-        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        txt_log.AppendText(ftp.SessionLog + vbCrLf)
         If (wdbool = False) Then
             wdlong = ftp.ConnectFailReason
             If (wdlong = "301") Then
@@ -114,7 +114,7 @@ Partial Public Class Form1
                 wdlong = "0"
                 wdstr = ftp.SessionLog
                 '  Append to the log string
-                txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+                txt_log.AppendText(ftp.SessionLog + vbCrLf)
                 fcurrentitem = lst_flines.SelectedIndex
                 ccurrentitem = lst_clines.SelectedIndex
 
@@ -124,7 +124,7 @@ Partial Public Class Form1
                 wdlong = "0"
                 wdstr = ftp.SessionLog
                 '  Append to the log string
-                txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+                txt_log.AppendText(ftp.SessionLog + vbCrLf)
                 fcurrentitem = lst_flines.SelectedIndex
                 ccurrentitem = lst_clines.SelectedIndex
                 Exit Sub
@@ -132,6 +132,7 @@ Partial Public Class Form1
         End If
         wdbool = ftp.ChangeRemoteDir(txt_path.Text)
         If (wdbool = False) Then
+            ftp.Disconnect()
             MsgBox("Connection Failed")
             wdlong = "0"
             Exit Sub
@@ -144,6 +145,7 @@ Partial Public Class Form1
         wdlong = ftp.ConnectFailReason
 
         If (wdbool = False) Then
+            ftp.Disconnect()
             MsgBox("Upload Failed - possible permissions issue")
             wdlong = "0"
             Exit Sub
@@ -159,7 +161,7 @@ Partial Public Class Form1
 
         wdstr = ftp.SessionLog
         '  Append to the log string
-        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        txt_log.AppendText(ftp.SessionLog + vbCrLf)
         fcurrentitem = lst_flines.SelectedIndex
         ccurrentitem = lst_clines.SelectedIndex
     End Sub
@@ -194,7 +196,7 @@ Partial Public Class Form1
             ftp.Hostname = cmb_host.Text
             ftp.Username = txt_ftpuser.Text
             ftp.Password = txt_ftppass.Text
-            ftp.Port = CInt(txt_ftpport.Text)
+            ftp.Port = Val(txt_ftpport.Text)
 
             If chk_pasv.Checked = False Then
                 ftp.Passive = False
@@ -230,6 +232,7 @@ Partial Public Class Form1
             wdbool = ftp.ChangeRemoteDir(txt_path.Text)
 
             If (wdbool = False) Then
+                ftp.Disconnect()
                 MsgBox("Connection Failed")
                 wdlong = "0"
                 Exit Sub
@@ -244,6 +247,7 @@ Partial Public Class Form1
                 wdlong = "0"
 
             Else
+                ftp.Disconnect()
                 MsgBox("CCcam.cfg Saved")
                 Exit Sub
             End If
@@ -255,7 +259,7 @@ Partial Public Class Form1
 
             wdstr = ftp.SessionLog
             '  Append to the log string
-            txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+            txt_log.AppendText(ftp.SessionLog + vbCrLf)
         End If
     End Sub
     Private Sub btn_sshccrestart_Click(sender As System.Object, e As System.EventArgs) Handles btn_sshccrestart.Click
@@ -277,6 +281,20 @@ Partial Public Class Form1
 
     Private Sub Sexec1_OnSSHServerAuthentication(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecSSHServerAuthenticationEventArgs) Handles ssh_exec.OnSSHServerAuthentication
         ' THIS EVENT FIRES TO VALIDATE THE SSH HOST
+        ' The first key a host shows is kept as a known-hosts line "host algorithm key"; from then
+        ' on only that key is accepted for that host, and any other is rejected.
+        Dim hostkey As String = ssh_exec.SSHHost & " " & e.KeyAlgorithm & " " & Convert.ToBase64String(e.HostKeyB)
+        If My.Settings.sshhostkeys Is Nothing Then
+            My.Settings.sshhostkeys = New ArrayList
+        End If
+        For Each known As String In My.Settings.sshhostkeys
+            If known.StartsWith(ssh_exec.SSHHost & " ") Then
+                e.Accept = (known = hostkey)
+                Exit Sub
+            End If
+        Next
+        My.Settings.sshhostkeys.Add(hostkey)
+        My.Settings.Save()
         e.Accept = True
     End Sub
 
@@ -296,7 +314,8 @@ Partial Public Class Form1
         For ddlinextmp = 0 To ddlinextmp2
             ddlinetmpstring = lst_ddconfig.Items(ddlinextmp)
 
-            If InStr(ddlinetmpstring, "password='") Then
+            ' The host line follows the password line, so a password line that ends the file has none.
+            If InStr(ddlinetmpstring, "password='") And ddlinextmp < ddlinextmp2 Then
                 ddlinextmp += 1
                 ddlinetmpstring = lst_ddconfig.Items(ddlinextmp)
 
@@ -356,7 +375,7 @@ Partial Public Class Form1
         ftp.Hostname = cmb_host.Text
         ftp.Username = txt_ftpuser.Text
         ftp.Password = txt_ftppass.Text
-        ftp.Port = CInt(txt_ftpport.Text)
+        ftp.Port = Val(txt_ftpport.Text)
 
 
         If chk_pasv.Checked = False Then
@@ -374,7 +393,7 @@ Partial Public Class Form1
         'Connect and login to the FTP server.
 
         wdbool = ftp.Connect()
-        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        txt_log.AppendText(ftp.SessionLog + vbCrLf)
         If (wdbool = False) Then
 
             MsgBox("Connection Failed")
@@ -382,6 +401,7 @@ Partial Public Class Form1
         End If
         wdbool = ftp.ChangeRemoteDir("/etc")
         If (wdbool = False) Then
+            ftp.Disconnect()
             MsgBox("Connection Failed")
             Exit Sub
         End If
@@ -402,7 +422,7 @@ Partial Public Class Form1
 
         wdstr = ftp.SessionLog
         '  Append to the log string
-        txt_log.AppendText(txt_log.Text + ftp.SessionLog + vbCrLf)
+        txt_log.AppendText(ftp.SessionLog + vbCrLf)
     End Sub
     Private Sub ddfullreset()
 

@@ -185,9 +185,9 @@ Public Class exclude
 
                         ' Walks the comma-separated entries against one box. A match is substring
                         ' containment, so an entry can tick several boxes and is added once per
-                        ' box.
+                        ' box. An empty entry, as in "A, , B", matches no box.
                         Do While InStr(initstring, ",") > 0
-                            If InStr(txtboxarray(index).Text, initstring.Substring(0, tempstringpos - 1)) _
+                            If initstring.Substring(0, tempstringpos - 1) <> "" And InStr(txtboxarray(index).Text, initstring.Substring(0, tempstringpos - 1)) _
                             <> 0 Then
 
                                 chkboxarray(index).Checked = True
@@ -198,7 +198,7 @@ Public Class exclude
                             tempstringpos = InStr(initstring, ",")
                         Loop
 
-                        If InStr(txtboxarray(index).Text, initstring) <> 0 Then
+                        If initstring <> "" And InStr(txtboxarray(index).Text, initstring) <> 0 Then
 
                             chkboxarray(index).Checked = True
                             exclude_array.Add(initstring)

@@ -160,7 +160,8 @@ Public Class excludesid
         Dim sidtext As String = ""
         Dim frmexcludesid As Form = Nothing
         frmexcludesid = DirectCast(frmexclude, Form)
-        For excludefilereaderi2 As Integer = 0 To threadsplit1
+        ' threadsplit8mod is Count - 1, so an empty channel list gives worker 1 nothing to read.
+        For excludefilereaderi2 As Integer = 0 To Math.Min(threadsplit1, threadsplit8mod)
             ' Comparisons are upper-cased on both sides, so matching ignores case.
             fieldCompare2 = UCase(s1_excludefilereader2(excludefilereaderi2))
             sidtext = threadexcludesid_text
@@ -427,19 +428,18 @@ skipcommas:
             excludesid_old_array.CopyTo(excludesid_old_array_unmatched)
             Dim s2_iCnt As Integer = 0
             Dim s2_upper As Integer = Form1.excludefilereader2.Count - 1
-            ' VB "/" divides as Double, and storing the result in an Integer rounds it to the
-            ' nearest even value. Example: 101 channel lines give 100 / 8 = 12.5, which rounds to
-            ' 12.
-            s2_iCnt = s2_iCnt + ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit1 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit2 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit3 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit4 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit5 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit6 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit7 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit8 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit8mod = ((Form1.excludefilereader2.Count - 1) / 8)
+            ' VB "\" divides as Integer and rounds down, so no chunk but the last runs past the
+            ' end. Example: 101 channel lines give 100 \ 8 = 12, and 14 lines give 13 \ 8 = 1.
+            s2_iCnt = s2_iCnt + ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit1 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit2 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit3 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit4 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit5 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit6 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit7 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit8 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit8mod = ((Form1.excludefilereader2.Count - 1) \ 8)
             ' Nets out to threadsplit8mod = Count - 1. Example with 101 lines: 12 + (100 - 12) =
             ' 100. That gives the ranges 0-12, 13-24, ..., 85-100.
             If s2_iCnt <> Form1.excludefilereader2.Count - 1 Then
@@ -590,16 +590,16 @@ skipcommas:
             excludesid_old_array.CopyTo(excludesid_old_array_unmatched)
             Dim s2_iCnt As Integer = 0
             Dim s2_upper As Integer = Form1.excludefilereader2.Count - 1
-            s2_iCnt = s2_iCnt + ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit1 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit2 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit3 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit4 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit5 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit6 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit7 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit8 = ((Form1.excludefilereader2.Count - 1) / 8)
-            threadsplit8mod = ((Form1.excludefilereader2.Count - 1) / 8)
+            s2_iCnt = s2_iCnt + ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit1 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit2 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit3 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit4 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit5 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit6 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit7 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit8 = ((Form1.excludefilereader2.Count - 1) \ 8)
+            threadsplit8mod = ((Form1.excludefilereader2.Count - 1) \ 8)
             If s2_iCnt <> Form1.excludefilereader2.Count - 1 Then
                 If s2_iCnt < Form1.excludefilereader2.Count - 1 Then
                     s2_iCnt = ((Form1.excludefilereader2.Count - 1) - (s2_iCnt))
@@ -801,8 +801,8 @@ skipcommas:
         Dim myobject(0 To lst_channels.SelectedItems.Count - 1) As Object
         lst_channels.SelectedItems.CopyTo(myobject, 0)
         ' Into an empty list, all selected lines go in at once, without the duplicate and limit
-        ' checks below.
-        If lst_excludelist.Items.Count = 0 Then
+        ' checks below, when they are no more than the limit.
+        If lst_excludelist.Items.Count = 0 And UBound(myobject) < Form1.exclude_sid_limit Then
             lst_excludelist.Items.AddRange(myobject)
             GoTo unavailablehost
         End If
@@ -856,6 +856,8 @@ unavailablehost:
         Dim screenscreencustomext As String = ""
         Dim screenscreencustomextlist As New ArrayList
         Dim screenscreencustomsplit2 As Integer = 0
+        ' An empty box adds nothing.
+        If Trim(txt_excludesidcustom.Text) = "" Then Exit Sub
         screenscreencustomext = txt_excludesidcustom.Text
         screenscreencustomsplit2 = InStr(screenscreencustomext, ",")
         If screenscreencustomsplit2 = 0 Then

@@ -152,6 +152,11 @@ Public Class ConnectionTests
         Assert.Equal({"zed.example", "abc.example", "mid.example", "host.example"}, Rows())
         Assert.Equal("host.example 12000 user pass yes 3 None enabled", Shown())
         Assert.Equal("C: host.example 12000 user pass yes { 0:0:3 }", SavedClines()(3))
+        Ui.Run(Sub()
+                   Ui.Enter(f.txt_clip1, "C: glued.example 12000 user pass no{0:0:1}")
+                   f.btn_clip1paste.PerformClick()
+               End Sub)
+        Assert.Equal("glued.example 12000 user pass no 2 None enabled", Shown())
     End Sub
 
     <Fact>

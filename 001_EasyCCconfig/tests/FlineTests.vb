@@ -24,6 +24,25 @@ Public Class FlineTests
     End Sub
 
     <Fact>
+    Public Sub ShortLinesWithoutHeadersLoadAndSave()
+        Ui.Open(f, "F: carl cpass 1 0 0" & vbCrLf & "F: dora dpass 1 0 0 { 0100:000080, 0:0:1, 0500:000000 }" & vbCrLf &
+                "C: short.example 12000 u1 p1" & vbCrLf & "C: tight.example 13000 u2 p2 yes { 0:0:1, 0500:030700}" & vbCrLf)
+        Ui.Run(Sub()
+                   Assert.Equal({"carl", "dora"}, f.lst_flines.Items.Cast(Of String)())
+                   Ui.Pick(f.lst_flines, 1)
+                   Assert.Equal("0100:000080,0500:000000", f.txt_flineexclude.Text)
+                   Assert.Equal("1", f.txt_flinereshares.Text)
+                   Assert.Equal({"short.example", "tight.example"}, f.lst_clines.Items.Cast(Of String)())
+                   Ui.Pick(f.lst_clines, 1)
+                   Assert.Equal("0500:030700", f.txt_clinefilter.Text)
+               End Sub)
+        Dim saved = Ui.Save(f)
+        Assert.Equal({"F: carl cpass 1 0 0 { 0:0:2 }", "F: dora dpass 1 0 0 { 0:0:1, 0100:000080,0500:000000 }"}, Friends(saved))
+        Assert.Contains("C: short.example 12000 u1 p1 no" & vbCrLf, saved)
+        Assert.Contains("C: tight.example 13000 u2 p2 yes { 0:0:1, 0500:030700 }", saved)
+    End Sub
+
+    <Fact>
     Public Sub OpenThenSaveKeepsEveryField()
         Ui.Open(f, Config)
         Ui.Run(Sub()

@@ -62,6 +62,15 @@ Public Class FtpTests
     End Sub
 
     <Fact>
+    Public Sub EmptyPortSaysConnectionFailed()
+        Ui.Run(Sub()
+                   f.txt_ftpport.Text = ""
+                   f.btn_get.PerformClick()
+               End Sub)
+        Assert.Equal({"Connection Failed"}, Ui.TakeMessages())
+    End Sub
+
+    <Fact>
     Public Sub LockedComponentSaysConnectionFailedAndMovesNothing()
         Ui.Run(Sub() f.btn_get.PerformClick())
         Ftp2.TestUnlock = False

@@ -39,6 +39,23 @@ Public Class LimitsTests
     End Sub
 
     <Fact>
+    Public Sub ProviderWithoutCodesTicksNoOtherOnReopen()
+        Ui.Run(Sub()
+                   f.btn_exclude.PerformClick()
+                   Dim d = Easy_CCconfig.My.MyProject.Forms.exclude
+                   d.chk_canalnl.Checked = True
+                   d.txt_canalnl.Text = ""
+                   d.btn_excludeok.PerformClick()
+                   f.btn_exclude.PerformClick()
+                   d = Easy_CCconfig.My.MyProject.Forms.exclude
+                   Assert.True(d.chk_skyuk.Checked)
+                   Assert.False(d.chk_ART.Checked)
+                   d.btn_excludeok.PerformClick()
+               End Sub)
+        Assert.Equal("F: alice apass 1 0 0 { 0:0:2, 0963:0:0, 0961:0:0 }", SavedFriend(0))
+    End Sub
+
+    <Fact>
     Public Sub ChannelLimitsChosenInTheDialogReachTheFriend()
         Dim d = ChannelLimits()
         Ui.Run(Sub()
@@ -79,8 +96,7 @@ Public Class LimitsTests
 
     <Fact>
     Public Sub LoadNewListsTheChannelsOfAnotherFile()
-        Dim other = Path.Combine(Ui.NewFolder(), "other.channelinfo")
-        IO.File.WriteAllText(other, String.Join(vbCrLf, Enumerable.Range(1, 9).Select(Function(i) $"0D02:0000A0:000{i} ""Other {i}""")) & vbCrLf)
+        Dim other = ChannelFile(9)
         Ui.Run(Sub() Ui.Pick(f.lst_flines, 1))
         Dim d = ChannelLimits()
         Ui.FileAnswers.Enqueue(other)
@@ -91,6 +107,22 @@ Public Class LimitsTests
                    Assert.Equal({"0963:000000:0dcc"}, d.lst_excludelist.Items.Cast(Of String)())
                End Sub)
         Assert.Equal(other, Easy_CCconfig.My.MySettings.Default.custom_channelinfo)
+        ' The eight workers share any length of list, none included. (A worker reading past the
+        ' end would end the program; the test host's legacy exception policy hides that here.)
+        For Each lines In {14, 0}
+            Ui.FileAnswers.Enqueue(ChannelFile(lines))
+            Ui.Run(Sub()
+                       d.btn_loadsid.PerformClick()
+                       Assert.Equal(lines, d.lst_channels.Items.Count)
+                       Assert.Equal({"0963:000000:0dcc"}, d.lst_excludelist.Items.Cast(Of String)())
+                   End Sub)
+        Next
         Easy_CCconfig.My.MySettings.Default.custom_channelinfo = ""
     End Sub
+
+    Private Function ChannelFile(lines As Integer) As String
+        Dim file = Path.Combine(Ui.NewFolder(), "other.channelinfo")
+        IO.File.WriteAllText(file, String.Join(vbCrLf, Enumerable.Range(1, lines).Select(Function(i) $"0D02:0000A0:{i:x4} ""Other {i}""")) & vbCrLf)
+        Return file
+    End Function
 End Class

@@ -4,7 +4,11 @@ Public Class SshTests
     Private ReadOnly f As Form1 = Ui.NewForm()
 
     Public Sub New()
-        Ui.Run(Sub() f.cmb_host.Text = "127.0.0.1")
+        ' Each start of the stand-in makes a new host key, so each test starts with none known.
+        Ui.Run(Sub()
+                   f.cmb_host.Text = "127.0.0.1"
+                   Easy_CCconfig.My.MySettings.Default.sshhostkeys = Nothing
+               End Sub)
         Ui.TakeMessages()
     End Sub
 
@@ -33,6 +37,21 @@ Public Class SshTests
         Assert.Equal(2, said.Count)
         Assert.All(said, Sub(m) Assert.StartsWith("SSH login failed", m))
         Assert.Equal("", Ui.Run(Function() f.txt_ssh.Text))
+    End Sub
+
+    <Fact>
+    Public Sub AnotherHostKeyForAKnownHostIsRejected()
+        Using server = ReceiverServer.Ssh("root", "YOUR_SSH_PASSWORD")
+            Ui.Run(Sub() Restart("btn_sshccrestart"))
+        End Using
+        Using impostor = ReceiverServer.Ssh("root", "YOUR_SSH_PASSWORD")
+            Ui.Run(Sub() Restart("btn_sshddrestart"))
+            Assert.Equal("", impostor.SshCommands())
+        End Using
+        Dim said = Ui.TakeMessages()
+        Assert.Equal("CCcam Restarted", said(0))
+        Assert.StartsWith("Server host key rejected", said(1))
+        Assert.Equal("stand-in ran: cccam restart" & Environment.NewLine, Ui.Run(Function() f.txt_ssh.Text))
     End Sub
 
     Private Sub Restart(button As String)

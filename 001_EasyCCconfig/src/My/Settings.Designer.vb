@@ -409,6 +409,17 @@ Namespace My
                 Me("custom_channelinfo") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public Property sshhostkeys() As Global.System.Collections.ArrayList
+            Get
+                Return CType(Me("sshhostkeys"),Global.System.Collections.ArrayList)
+            End Get
+            Set
+                Me("sshhostkeys") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
