@@ -44,7 +44,7 @@ Partial Class Form1
     Friend WithEvents btn_sshddrestart As System.Windows.Forms.Button
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents btn_uddconfig As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmd_ddclientgetlocal As System.Windows.Forms.Button
     Friend WithEvents chk_ddsort As System.Windows.Forms.CheckBox
     Friend WithEvents lst_ddhosts As System.Windows.Forms.ListBox
     Friend WithEvents txt_ddconfig As System.Windows.Forms.TextBox

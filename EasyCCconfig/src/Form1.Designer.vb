@@ -47,7 +47,7 @@ Partial Class Form1
         Me.btn_sddconfig = New System.Windows.Forms.Button
         Me.btn_sshddrestart = New System.Windows.Forms.Button
         Me.btn_uddconfig = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.cmd_ddclientgetlocal = New System.Windows.Forms.Button
         Me.chk_ddsort = New System.Windows.Forms.CheckBox
         Me.lst_ddhosts = New System.Windows.Forms.ListBox
         Me.txt_ddconfig = New System.Windows.Forms.TextBox
@@ -98,7 +98,7 @@ Partial Class Form1
         Me.lbl_clinehost = New System.Windows.Forms.Label
         Me.lbl_clines = New System.Windows.Forms.Label
         Me.lst_clines = New System.Windows.Forms.ListBox
-        Me.cmd_test = New System.Windows.Forms.Button
+        Me.cmd_getlocal = New System.Windows.Forms.Button
         Me.txt_log = New System.Windows.Forms.TextBox
         Me.btn_get = New System.Windows.Forms.Button
         Me.ssh_exec = New nsoftware.IPWorksSSH.Sexec(Me.components)
@@ -496,14 +496,14 @@ Partial Class Form1
         Me.btn_uddconfig.Text = "Upload DDclient"
         Me.btn_uddconfig.UseVisualStyleBackColor = True
         '
-        'Button1
+        'cmd_ddclientgetlocal
         '
-        Me.Button1.Location = New System.Drawing.Point(664, 764)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(155, 29)
-        Me.Button1.TabIndex = 302
-        Me.Button1.Text = "DDclient Get local"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.cmd_ddclientgetlocal.Location = New System.Drawing.Point(664, 764)
+        Me.cmd_ddclientgetlocal.Name = "cmd_ddclientgetlocal"
+        Me.cmd_ddclientgetlocal.Size = New System.Drawing.Size(155, 29)
+        Me.cmd_ddclientgetlocal.TabIndex = 302
+        Me.cmd_ddclientgetlocal.Text = "DDclient Get local"
+        Me.cmd_ddclientgetlocal.UseVisualStyleBackColor = True
         '
         'chk_ddsort
         '
@@ -977,14 +977,14 @@ Partial Class Form1
         Me.lst_clines.Size = New System.Drawing.Size(180, 134)
         Me.lst_clines.TabIndex = 255
         '
-        'cmd_test
+        'cmd_getlocal
         '
-        Me.cmd_test.Location = New System.Drawing.Point(664, 716)
-        Me.cmd_test.Name = "cmd_test"
-        Me.cmd_test.Size = New System.Drawing.Size(155, 29)
-        Me.cmd_test.TabIndex = 254
-        Me.cmd_test.Text = "CCcam Get Local"
-        Me.cmd_test.UseVisualStyleBackColor = True
+        Me.cmd_getlocal.Location = New System.Drawing.Point(664, 716)
+        Me.cmd_getlocal.Name = "cmd_getlocal"
+        Me.cmd_getlocal.Size = New System.Drawing.Size(155, 29)
+        Me.cmd_getlocal.TabIndex = 254
+        Me.cmd_getlocal.Text = "CCcam Get Local"
+        Me.cmd_getlocal.UseVisualStyleBackColor = True
         '
         'txt_log
         '
@@ -1202,7 +1202,7 @@ Partial Class Form1
         Me.Controls.Add(Me.btn_sshddrestart)
         Me.Controls.Add(Me.PictureBox2)
         Me.Controls.Add(Me.btn_uddconfig)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.cmd_ddclientgetlocal)
         Me.Controls.Add(Me.chk_ddsort)
         Me.Controls.Add(Me.lst_ddhosts)
         Me.Controls.Add(Me.txt_ddconfig)
@@ -1254,7 +1254,7 @@ Partial Class Form1
         Me.Controls.Add(Me.lbl_clinehost)
         Me.Controls.Add(Me.lbl_clines)
         Me.Controls.Add(Me.lst_clines)
-        Me.Controls.Add(Me.cmd_test)
+        Me.Controls.Add(Me.cmd_getlocal)
         Me.Controls.Add(Me.txt_log)
         Me.Controls.Add(Me.btn_get)
         Me.Controls.Add(Me.lbl_host)

@@ -188,7 +188,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub cmd_test_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_test.Click
+    Private Sub cmd_getlocal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_getlocal.Click
 
         fullreset()
         flinecount = 0

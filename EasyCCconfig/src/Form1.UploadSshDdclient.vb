@@ -279,7 +279,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Sexec1_OnSSHServerAuthentication(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecSSHServerAuthenticationEventArgs) Handles ssh_exec.OnSSHServerAuthentication
+    Private Sub ssh_exec_OnSSHServerAuthentication(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecSSHServerAuthenticationEventArgs) Handles ssh_exec.OnSSHServerAuthentication
         ' THIS EVENT FIRES TO VALIDATE THE SSH HOST
         ' The first key a host shows is kept as a known-hosts line "host algorithm key"; from then
         ' on only that key is accepted for that host, and any other is rejected.
@@ -298,7 +298,7 @@ Partial Public Class Form1
         e.Accept = True
     End Sub
 
-    Private Sub Sexec1_OnStdout(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecStdoutEventArgs) Handles ssh_exec.OnStdout
+    Private Sub ssh_exec_OnStdout(ByVal sender As Object, ByVal e As nsoftware.IPWorksSSH.SexecStdoutEventArgs) Handles ssh_exec.OnStdout
         txt_ssh.AppendText(e.Text.Replace(vbLf, Environment.NewLine))
     End Sub
     Private Sub ddline_search()
@@ -481,7 +481,7 @@ Partial Public Class Form1
             txt_ddhost.Text = ddhost(ddcurrentitem)
         End If
     End Sub
-    Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub cmd_ddclientgetlocal_Click(sender As System.Object, e As System.EventArgs) Handles cmd_ddclientgetlocal.Click
         ddfullreset()
         ddcount = 0
         lst_ddconfig.Items.Clear()

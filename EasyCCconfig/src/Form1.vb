@@ -58,7 +58,7 @@ Partial Public Class Form1
     Friend WithEvents lbl_clinehost As System.Windows.Forms.Label
     Friend WithEvents lbl_clines As System.Windows.Forms.Label
     Friend WithEvents lst_clines As System.Windows.Forms.ListBox
-    Friend WithEvents cmd_test As System.Windows.Forms.Button
+    Friend WithEvents cmd_getlocal As System.Windows.Forms.Button
     Friend WithEvents txt_log As System.Windows.Forms.TextBox
     Friend WithEvents btn_get As System.Windows.Forms.Button
     Friend WithEvents ssh_exec As nsoftware.IPWorksSSH.Sexec

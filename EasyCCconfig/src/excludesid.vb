@@ -825,7 +825,7 @@ skipcommas:
 unavailablehost:
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_customhelp.Click
+    Private Sub btn_customhelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_customhelp.Click
         MsgBox("Enter SID's comma separated: 4AE0:000000:69d2, 4AE0:000000:794a")
     End Sub
 

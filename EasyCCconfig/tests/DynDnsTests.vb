@@ -128,7 +128,7 @@ Public Class DynDnsTests
     Public Sub GetLocalParsesTheConfigBox()
         Ui.Run(Sub()
                    f.txt_ddconfig.Text = Conf.Replace("a.example,x.example,b.example", "p.example,q.example")
-                   f.Button1.PerformClick()
+                   f.cmd_ddclientgetlocal.PerformClick()
                End Sub)
         Assert.Equal({"p.example", "q.example"}, Hosts())
     End Sub

@@ -16,7 +16,7 @@ Public Class FlineTests
     Public Sub GetLocalFillsTheListsFromTheConfigBox()
         Ui.Run(Sub()
                    f.txt_config.Text = Config
-                   f.cmd_test.PerformClick()
+                   f.cmd_getlocal.PerformClick()
                    Assert.Equal({"alice", "bob"}, f.lst_flines.Items.Cast(Of String)())
                    Assert.Equal({"one.example"}, f.lst_clines.Items.Cast(Of String)())
                    Assert.Equal("apass", f.txt_flinepass.Text)
