@@ -384,9 +384,9 @@ Public Class excludesid
     ''' eight-way scan and fill the exclude list.
     ''' </summary>
     Private Function sidload2()
-        Dim allfoldersvariable As String = ""
+        Dim remainingsids As String = ""
         Dim commapos As Integer = 0
-        Dim templatesfolder As String = ""
+        Dim addedsids As String = ""
 
         lst_channels.BeginUpdate()
         For allvar As Integer = 0 To Form1.excludefilereader2.Count - 1
@@ -397,31 +397,31 @@ Public Class excludesid
         ' Splits the stored field on commas and trims each piece. A piece is skipped when it
         ' already occurs as a substring of the earlier accepted pieces. Example: "A, B, A" gives
         ' A, B.
-        allfoldersvariable = Form1.txt_flineexcludesid.Text
-        If Trim(allfoldersvariable) <> "" Then
-            commapos = InStr(allfoldersvariable, ",")
+        remainingsids = Form1.txt_flineexcludesid.Text
+        If Trim(remainingsids) <> "" Then
+            commapos = InStr(remainingsids, ",")
             If commapos = 0 Then
-                excludesid_old_array.Add(Trim(allfoldersvariable))
+                excludesid_old_array.Add(Trim(remainingsids))
                 GoTo skipcommas
             End If
             Do Until commapos = 0
                 ' InStr is 1-based, so commapos - 1 is the number of characters before the comma.
-                Dim excludesid_oldsplit As String = Trim(allfoldersvariable.Substring(0, commapos - 1))
-                If InStr(templatesfolder, Trim(allfoldersvariable.Substring(0, commapos - 1))) Then
+                Dim excludesid_oldsplit As String = Trim(remainingsids.Substring(0, commapos - 1))
+                If InStr(addedsids, Trim(remainingsids.Substring(0, commapos - 1))) Then
                     GoTo skipaddarray
                 End If
-                excludesid_old_array.Add(Trim(allfoldersvariable.Substring(0, commapos - 1)))
-                templatesfolder = templatesfolder & Trim(allfoldersvariable.Substring(0, commapos - 1)) & ","
+                excludesid_old_array.Add(Trim(remainingsids.Substring(0, commapos - 1)))
+                addedsids = addedsids & Trim(remainingsids.Substring(0, commapos - 1)) & ","
 skipaddarray:
                 ' Substring(commapos) drops everything up to and including the comma.
-                allfoldersvariable = allfoldersvariable.Substring(commapos)
-                commapos = InStr(allfoldersvariable, ",")
+                remainingsids = remainingsids.Substring(commapos)
+                commapos = InStr(remainingsids, ",")
             Loop
-            If Len(allfoldersvariable) > 0 Then
-                If InStr(templatesfolder, Trim(allfoldersvariable)) Then
+            If Len(remainingsids) > 0 Then
+                If InStr(addedsids, Trim(remainingsids)) Then
                     GoTo skipcommas
                 End If
-                excludesid_old_array.Add(Trim(allfoldersvariable))
+                excludesid_old_array.Add(Trim(remainingsids))
             End If
 skipcommas:
             ReDim excludesid_old_array_unmatched(excludesid_old_array.Count - 1)
@@ -551,9 +551,9 @@ skipcommas:
     ''' </summary>
     Private Sub excludesid_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim allfoldersvariable As String = ""
+        Dim remainingsids As String = ""
         Dim commapos As Integer = 0
-        Dim templatesfolder As String = ""
+        Dim addedsids As String = ""
 
         lst_channels.BeginUpdate()
         For allvar As Integer = 0 To Form1.excludefilereader2.Count - 1
@@ -561,29 +561,29 @@ skipcommas:
         Next
         lst_channels.EndUpdate()
 
-        allfoldersvariable = Form1.txt_flineexcludesid.Text
-        If Trim(allfoldersvariable) <> "" Then
-            commapos = InStr(allfoldersvariable, ",")
+        remainingsids = Form1.txt_flineexcludesid.Text
+        If Trim(remainingsids) <> "" Then
+            commapos = InStr(remainingsids, ",")
             If commapos = 0 Then
-                excludesid_old_array.Add(Trim(allfoldersvariable))
+                excludesid_old_array.Add(Trim(remainingsids))
                 GoTo skipcommas
             End If
             Do Until commapos = 0
-                Dim excludesid_oldsplit As String = Trim(allfoldersvariable.Substring(0, commapos - 1))
-                If InStr(templatesfolder, Trim(allfoldersvariable.Substring(0, commapos - 1))) Then
+                Dim excludesid_oldsplit As String = Trim(remainingsids.Substring(0, commapos - 1))
+                If InStr(addedsids, Trim(remainingsids.Substring(0, commapos - 1))) Then
                     GoTo skipaddarray
                 End If
-                excludesid_old_array.Add(Trim(allfoldersvariable.Substring(0, commapos - 1)))
-                templatesfolder = templatesfolder & Trim(allfoldersvariable.Substring(0, commapos - 1)) & ","
+                excludesid_old_array.Add(Trim(remainingsids.Substring(0, commapos - 1)))
+                addedsids = addedsids & Trim(remainingsids.Substring(0, commapos - 1)) & ","
 skipaddarray:
-                allfoldersvariable = allfoldersvariable.Substring(commapos)
-                commapos = InStr(allfoldersvariable, ",")
+                remainingsids = remainingsids.Substring(commapos)
+                commapos = InStr(remainingsids, ",")
             Loop
-            If Len(allfoldersvariable) > 0 Then
-                If InStr(templatesfolder, Trim(allfoldersvariable)) Then
+            If Len(remainingsids) > 0 Then
+                If InStr(addedsids, Trim(remainingsids)) Then
                     GoTo skipcommas
                 End If
-                excludesid_old_array.Add(Trim(allfoldersvariable))
+                excludesid_old_array.Add(Trim(remainingsids))
             End If
 skipcommas:
             ReDim excludesid_old_array_unmatched(excludesid_old_array.Count - 1)
@@ -699,13 +699,13 @@ skipcommas:
     ''' search text, ignoring case. An empty search keeps every non-empty line. The previous
     ''' selection is lost.
     ''' </summary>
-    Private Function enterdetect()
+    Private Function channel_search()
         lst_channels.Items.Clear()
         lst_channels.BeginUpdate()
-        For templineloadbackupcomplete As Integer = 0 To Form1.excludefilereader2.Count - 1
-            Dim channelinfo As String = UCase(Form1.excludefilereader2(templineloadbackupcomplete))
+        For channelindex As Integer = 0 To Form1.excludefilereader2.Count - 1
+            Dim channelinfo As String = UCase(Form1.excludefilereader2(channelindex))
             If InStr(channelinfo, UCase(txt_search.Text)) <> 0 Then
-                lst_channels.Items.Add(Form1.excludefilereader2(templineloadbackupcomplete))
+                lst_channels.Items.Add(Form1.excludefilereader2(channelindex))
             End If
         Next
         lst_channels.EndUpdate()
@@ -715,7 +715,7 @@ skipcommas:
     Private Sub txt_search_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_search.KeyDown
 
         If e.KeyCode = Keys.Enter Then
-            enterdetect()
+            channel_search()
             ' Stops the Enter keystroke from being passed on to the text box.
             e.SuppressKeyPress = True
         End If
@@ -795,34 +795,34 @@ skipcommas:
     ''' entry already contains it. Adding stops at exclude_sid_limit.
     ''' </summary>
     Private Sub btn_transfersid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_transfersid.Click
-        Dim iSIP2 As Integer = 0
+        Dim alreadylisted As Integer = 0
         ' With nothing selected, the bounds are 0 To -1 and the array is empty, so nothing is
         ' added.
-        Dim myobject(0 To lst_channels.SelectedItems.Count - 1) As Object
-        lst_channels.SelectedItems.CopyTo(myobject, 0)
+        Dim selectedchannels(0 To lst_channels.SelectedItems.Count - 1) As Object
+        lst_channels.SelectedItems.CopyTo(selectedchannels, 0)
         ' Into an empty list, all selected lines go in at once, without the duplicate and limit
         ' checks below, when they are no more than the limit.
-        If lst_excludelist.Items.Count = 0 And UBound(myobject) < Form1.exclude_sid_limit Then
-            lst_excludelist.Items.AddRange(myobject)
-            GoTo unavailablehost
+        If lst_excludelist.Items.Count = 0 And UBound(selectedchannels) < Form1.exclude_sid_limit Then
+            lst_excludelist.Items.AddRange(selectedchannels)
+            GoTo transferdone
         End If
-        For excludefilereadersplit3 As Integer = 0 To UBound(myobject)
-            For excludefilereadersplit4 As Integer = 0 To lst_excludelist.Items.Count - 1
-                If InStr(lst_excludelist.Items(excludefilereadersplit4), myobject(excludefilereadersplit3)) Then
-                    iSIP2 = 1
+        For selectedindex As Integer = 0 To UBound(selectedchannels)
+            For listindex As Integer = 0 To lst_excludelist.Items.Count - 1
+                If InStr(lst_excludelist.Items(listindex), selectedchannels(selectedindex)) Then
+                    alreadylisted = 1
                 End If
             Next
-            If iSIP2 = 0 Then
+            If alreadylisted = 0 Then
                 If lst_excludelist.Items.Count > Form1.exclude_sid_limit - 1 Then
                     MsgBox("SID limit of 120 reached")
-                    iSIP2 = 0
+                    alreadylisted = 0
                     Exit Sub
                 End If
-                lst_excludelist.Items.Add(myobject(excludefilereadersplit3))
+                lst_excludelist.Items.Add(selectedchannels(selectedindex))
             End If
-            iSIP2 = 0
+            alreadylisted = 0
         Next
-unavailablehost:
+transferdone:
     End Sub
 
     Private Sub btn_customhelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_customhelp.Click
