@@ -335,8 +335,6 @@ Partial Public Class Form1
     End Sub
 
     Private Function FixNewLineChars(ByVal Text As String) As String
-        Dim vbLF As String = Chr(10)
-        Dim vbCR As String = Chr(13)
         Dim vbBel As String = Chr(7)
 
         Dim full As String

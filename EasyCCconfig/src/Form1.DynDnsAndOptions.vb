@@ -430,14 +430,14 @@ Partial Public Class Form1
                 fcurrentitemedit = CStr(cmb_flineemus.SelectedItem)
             End If
             If flinesorted = True Then
-                femussort.Item(fcurrentitem) = CStr(fcurrentitemedit)
+                femussort.Item(fcurrentitem) = fcurrentitemedit
                 ' fline_sortlink maps the display row to the unsorted index, keeping femus in step
                 ' with femussort.
-                femus.Item(fline_sortlink.Item(fcurrentitem)) = CStr(fcurrentitemedit)
+                femus.Item(fline_sortlink.Item(fcurrentitem)) = fcurrentitemedit
             End If
 
             If flinesorted <> True Then
-                femus.Item(fcurrentitem) = CStr(fcurrentitemedit)
+                femus.Item(fcurrentitem) = fcurrentitemedit
             End If
         End If
     End Sub
@@ -452,12 +452,12 @@ Partial Public Class Form1
                 fcurrentitemedit = CStr(cmb_flineemm.SelectedItem)
             End If
             If flinesorted = True Then
-                femmsort.Item(fcurrentitem) = CStr(fcurrentitemedit)
-                femm.Item(fline_sortlink.Item(fcurrentitem)) = CStr(fcurrentitemedit)
+                femmsort.Item(fcurrentitem) = fcurrentitemedit
+                femm.Item(fline_sortlink.Item(fcurrentitem)) = fcurrentitemedit
             End If
 
             If flinesorted <> True Then
-                femm.Item(fcurrentitem) = CStr(fcurrentitemedit)
+                femm.Item(fcurrentitem) = fcurrentitemedit
             End If
         End If
     End Sub

@@ -192,7 +192,7 @@ Partial Public Class Form1
 
                 ' fline_sortlink maps a sorted position to the entry's index in the unsorted list.
                 ' Both copies must get the new password, or they drift apart.
-                fpass((fline_sortlink(fcurrentitem))) = fcurrentitemedit
+                fpass(fline_sortlink(fcurrentitem)) = fcurrentitemedit
                 If btn_flinenew.Enabled = True Then
                     ' The friend's line is rebuilt as "C: host port user pass" so it shows the new
                     ' password.
@@ -231,7 +231,7 @@ Partial Public Class Form1
                 fexcludesort(fcurrentitem) = fcurrentitemedit
                 ' The sorted copy and the unsorted copy are both written through the sort link, as
                 ' with the password.
-                fexclude((fline_sortlink(fcurrentitem))) = fcurrentitemedit
+                fexclude(fline_sortlink(fcurrentitem)) = fcurrentitemedit
             Else
             End If
 

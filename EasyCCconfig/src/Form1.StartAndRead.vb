@@ -111,7 +111,7 @@ Partial Public Class Form1
         Return zfileinfo.Exists
     End Function
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        tThread1.Start((Me))
+        tThread1.Start(Me)
         Dim hostcount As Integer
         Dim ftpusercount As Integer
         Dim ftppasscount As Integer
