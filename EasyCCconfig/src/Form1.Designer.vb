@@ -74,7 +74,7 @@ Partial Class Form1
         Me.btn_flinenew = New System.Windows.Forms.Button
         Me.chk_flinesort = New System.Windows.Forms.CheckBox
         Me.txt_flinehost = New System.Windows.Forms.TextBox
-        Me.flinehost = New System.Windows.Forms.Label
+        Me.lbl_flinehost = New System.Windows.Forms.Label
         Me.lbl_clinefilter = New System.Windows.Forms.Label
         Me.txt_clinefilter = New System.Windows.Forms.TextBox
         Me.lbl_clineemus = New System.Windows.Forms.Label
@@ -107,7 +107,7 @@ Partial Class Form1
         Me.lbl_credits = New System.Windows.Forms.Label
         Me.cmb_host = New System.Windows.Forms.ComboBox
         Me.btn_deletehost = New System.Windows.Forms.Button
-        Me.Label1 = New System.Windows.Forms.Label
+        Me.lbl_ftpport = New System.Windows.Forms.Label
         Me.btn_excludesid = New System.Windows.Forms.Button
         Me.lbl_excludesid = New System.Windows.Forms.Label
         Me.PictureBox5 = New System.Windows.Forms.PictureBox
@@ -752,15 +752,15 @@ Partial Class Form1
         Me.txt_flinehost.Size = New System.Drawing.Size(150, 20)
         Me.txt_flinehost.TabIndex = 269
         '
-        'flinehost
+        'lbl_flinehost
         '
-        Me.flinehost.AutoSize = True
-        Me.flinehost.ForeColor = System.Drawing.Color.Black
-        Me.flinehost.Location = New System.Drawing.Point(254, 278)
-        Me.flinehost.Name = "flinehost"
-        Me.flinehost.Size = New System.Drawing.Size(29, 13)
-        Me.flinehost.TabIndex = 277
-        Me.flinehost.Text = "Host"
+        Me.lbl_flinehost.AutoSize = True
+        Me.lbl_flinehost.ForeColor = System.Drawing.Color.Black
+        Me.lbl_flinehost.Location = New System.Drawing.Point(254, 278)
+        Me.lbl_flinehost.Name = "lbl_flinehost"
+        Me.lbl_flinehost.Size = New System.Drawing.Size(29, 13)
+        Me.lbl_flinehost.TabIndex = 277
+        Me.lbl_flinehost.Text = "Host"
         '
         'lbl_clinefilter
         '
@@ -1054,14 +1054,14 @@ Partial Class Form1
         Me.btn_deletehost.Text = "X"
         Me.btn_deletehost.UseVisualStyleBackColor = True
         '
-        'Label1
+        'lbl_ftpport
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(221, 10)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(26, 13)
-        Me.Label1.TabIndex = 352
-        Me.Label1.Text = "Port"
+        Me.lbl_ftpport.AutoSize = True
+        Me.lbl_ftpport.Location = New System.Drawing.Point(221, 10)
+        Me.lbl_ftpport.Name = "lbl_ftpport"
+        Me.lbl_ftpport.Size = New System.Drawing.Size(26, 13)
+        Me.lbl_ftpport.TabIndex = 352
+        Me.lbl_ftpport.Text = "Port"
         '
         'btn_excludesid
         '
@@ -1154,7 +1154,7 @@ Partial Class Form1
         Me.Controls.Add(Me.txt_flineexcludesid)
         Me.Controls.Add(Me.btn_excludesid)
         Me.Controls.Add(Me.lbl_excludesid)
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lbl_ftpport)
         Me.Controls.Add(Me.btn_deletehost)
         Me.Controls.Add(Me.cmb_host)
         Me.Controls.Add(Me.txt_ftpport)
@@ -1230,7 +1230,7 @@ Partial Class Form1
         Me.Controls.Add(Me.btn_flinenew)
         Me.Controls.Add(Me.chk_flinesort)
         Me.Controls.Add(Me.txt_flinehost)
-        Me.Controls.Add(Me.flinehost)
+        Me.Controls.Add(Me.lbl_flinehost)
         Me.Controls.Add(Me.lbl_clinefilter)
         Me.Controls.Add(Me.txt_clinefilter)
         Me.Controls.Add(Me.lbl_clineemus)

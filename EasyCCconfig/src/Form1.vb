@@ -34,7 +34,7 @@ Partial Public Class Form1
     Friend WithEvents btn_flinenew As System.Windows.Forms.Button
     Friend WithEvents chk_flinesort As System.Windows.Forms.CheckBox
     Friend WithEvents txt_flinehost As System.Windows.Forms.TextBox
-    Friend WithEvents flinehost As System.Windows.Forms.Label
+    Friend WithEvents lbl_flinehost As System.Windows.Forms.Label
     Friend WithEvents lbl_clinefilter As System.Windows.Forms.Label
     Friend WithEvents txt_clinefilter As System.Windows.Forms.TextBox
     Friend WithEvents lbl_clineemus As System.Windows.Forms.Label
@@ -67,7 +67,7 @@ Partial Public Class Form1
     Friend WithEvents lbl_credits As System.Windows.Forms.Label
     Friend WithEvents cmb_host As System.Windows.Forms.ComboBox
     Friend WithEvents btn_deletehost As System.Windows.Forms.Button
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_ftpport As System.Windows.Forms.Label
     Friend WithEvents btn_excludesid As System.Windows.Forms.Button
     Friend WithEvents lbl_excludesid As System.Windows.Forms.Label
     Friend WithEvents txt_flineexcludesid As System.Windows.Forms.TextBox
