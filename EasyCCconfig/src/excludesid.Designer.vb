@@ -26,12 +26,12 @@ Partial Class excludesid
         Me.lbl_channelpath = New System.Windows.Forms.Label
         Me.btn_loadsid = New System.Windows.Forms.Button
         Me.txt_search = New System.Windows.Forms.TextBox
-        Me.Label1 = New System.Windows.Forms.Label
+        Me.lbl_multiselecthint = New System.Windows.Forms.Label
         Me.btn_confirm = New System.Windows.Forms.Button
         Me.btn_transfersid = New System.Windows.Forms.Button
         Me.lst_excludelist = New System.Windows.Forms.ListBox
         Me.lbl_search = New System.Windows.Forms.Label
-        Me.Label2 = New System.Windows.Forms.Label
+        Me.lbl_pressenter = New System.Windows.Forms.Label
         Me.txt_excludesidcustom = New System.Windows.Forms.TextBox
         Me.btn_excludesidcustom = New System.Windows.Forms.Button
         Me.btn_customhelp = New System.Windows.Forms.Button
@@ -75,15 +75,15 @@ Partial Class excludesid
         Me.txt_search.Size = New System.Drawing.Size(224, 20)
         Me.txt_search.TabIndex = 4
         '
-        'Label1
+        'lbl_multiselecthint
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.ForeColor = System.Drawing.Color.Firebrick
-        Me.Label1.Location = New System.Drawing.Point(221, 532)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(214, 13)
-        Me.Label1.TabIndex = 6
-        Me.Label1.Text = "Hold SHIFT or CTRL to select multiple items"
+        Me.lbl_multiselecthint.AutoSize = True
+        Me.lbl_multiselecthint.ForeColor = System.Drawing.Color.Firebrick
+        Me.lbl_multiselecthint.Location = New System.Drawing.Point(221, 532)
+        Me.lbl_multiselecthint.Name = "lbl_multiselecthint"
+        Me.lbl_multiselecthint.Size = New System.Drawing.Size(214, 13)
+        Me.lbl_multiselecthint.TabIndex = 6
+        Me.lbl_multiselecthint.Text = "Hold SHIFT or CTRL to select multiple items"
         '
         'btn_confirm
         '
@@ -121,15 +121,15 @@ Partial Class excludesid
         Me.lbl_search.TabIndex = 13
         Me.lbl_search.Text = "Search:"
         '
-        'Label2
+        'lbl_pressenter
         '
-        Me.Label2.AutoSize = True
-        Me.Label2.ForeColor = System.Drawing.Color.Firebrick
-        Me.Label2.Location = New System.Drawing.Point(364, 23)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(73, 13)
-        Me.Label2.TabIndex = 14
-        Me.Label2.Text = "Press ENTER"
+        Me.lbl_pressenter.AutoSize = True
+        Me.lbl_pressenter.ForeColor = System.Drawing.Color.Firebrick
+        Me.lbl_pressenter.Location = New System.Drawing.Point(364, 23)
+        Me.lbl_pressenter.Name = "lbl_pressenter"
+        Me.lbl_pressenter.Size = New System.Drawing.Size(73, 13)
+        Me.lbl_pressenter.TabIndex = 14
+        Me.lbl_pressenter.Text = "Press ENTER"
         '
         'txt_excludesidcustom
         '
@@ -195,12 +195,12 @@ Partial Class excludesid
         Me.Controls.Add(Me.btn_customhelp)
         Me.Controls.Add(Me.btn_excludesidcustom)
         Me.Controls.Add(Me.txt_excludesidcustom)
-        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.lbl_pressenter)
         Me.Controls.Add(Me.lbl_search)
         Me.Controls.Add(Me.lst_excludelist)
         Me.Controls.Add(Me.btn_transfersid)
         Me.Controls.Add(Me.btn_confirm)
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lbl_multiselecthint)
         Me.Controls.Add(Me.txt_search)
         Me.Controls.Add(Me.btn_loadsid)
         Me.Controls.Add(Me.lbl_channelpath)
@@ -219,12 +219,12 @@ Partial Class excludesid
     Friend WithEvents lbl_channelpath As System.Windows.Forms.Label
     Friend WithEvents btn_loadsid As System.Windows.Forms.Button
     Friend WithEvents txt_search As System.Windows.Forms.TextBox
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_multiselecthint As System.Windows.Forms.Label
     Friend WithEvents btn_confirm As System.Windows.Forms.Button
     Friend WithEvents btn_transfersid As System.Windows.Forms.Button
     Friend WithEvents lst_excludelist As System.Windows.Forms.ListBox
     Friend WithEvents lbl_search As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_pressenter As System.Windows.Forms.Label
     Friend WithEvents txt_excludesidcustom As System.Windows.Forms.TextBox
     Friend WithEvents btn_excludesidcustom As System.Windows.Forms.Button
     Friend WithEvents btn_customhelp As System.Windows.Forms.Button
