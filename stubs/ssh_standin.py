@@ -12,13 +12,13 @@ Nothing is really run. It prints "ready" once listening; one thread per connecti
 import argparse, socket, sys, threading, time
 import paramiko
 
-p = argparse.ArgumentParser(description="SSH service stand-in")
-p.add_argument("--host", default="127.0.0.1")
-p.add_argument("--port", type=int, default=22)
-p.add_argument("--user", default="root")
-p.add_argument("--password", required=True)
-p.add_argument("--log", required=True)
-a = p.parse_args()
+parser = argparse.ArgumentParser(description="SSH service stand-in")
+parser.add_argument("--host", default="127.0.0.1")
+parser.add_argument("--port", type=int, default=22)
+parser.add_argument("--user", default="root")
+parser.add_argument("--password", required=True)
+parser.add_argument("--log", required=True)
+options = parser.parse_args()
 HOST_KEY = paramiko.RSAKey.generate(2048)
 log_lock = threading.Lock()
 
@@ -31,7 +31,7 @@ class Server(paramiko.ServerInterface):
         return "password"
 
     def check_auth_password(self, username, password):
-        if username == a.user and password == a.password:
+        if username == options.user and password == options.password:
             self.user = username
             return paramiko.AUTH_SUCCESSFUL
         return paramiko.AUTH_FAILED
@@ -41,7 +41,7 @@ class Server(paramiko.ServerInterface):
 
     def check_channel_exec_request(self, channel, command):
         cmd = command.decode("utf-8", "replace")
-        with log_lock, open(a.log, "a", encoding="utf-8") as f:
+        with log_lock, open(options.log, "a", encoding="utf-8") as f:
             f.write("%s\t%s\n" % (self.user, cmd))
             f.flush()
         threading.Thread(target=self.answer, args=(channel, cmd), daemon=True).start()
@@ -70,11 +70,11 @@ def handle(conn):
         t.close()
 
 
-s = socket.socket(socket.AF_INET, socket.SOCK_STREAM)
-s.setsockopt(socket.SOL_SOCKET, socket.SO_REUSEADDR, 1)
-s.bind((a.host, a.port))
-s.listen(16)
+listener = socket.socket(socket.AF_INET, socket.SOCK_STREAM)
+listener.setsockopt(socket.SOL_SOCKET, socket.SO_REUSEADDR, 1)
+listener.bind((options.host, options.port))
+listener.listen(16)
 print("ready", flush=True)
 while True:
-    c, _ = s.accept()
-    threading.Thread(target=handle, args=(c,), daemon=True).start()
+    conn, _ = listener.accept()
+    threading.Thread(target=handle, args=(conn,), daemon=True).start()
